@@ -1,0 +1,14 @@
+Module modMain
+    Private Const RENVINIA_LINK As String = "http://www.paint-downloads.example/downloads/index.htm"
+
+    Public Sub Main()
+        ' Visual styles must be enabled before the first form is created.
+        Application.EnableVisualStyles()
+        Application.DoEvents()
+        Application.Run(New frmMain)
+    End Sub
+
+    Public Sub OpenJWLsite()
+        Process.Start("IExplore.exe", RENVINIA_LINK)
+    End Sub
+End Module
