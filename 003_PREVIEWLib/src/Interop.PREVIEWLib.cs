@@ -228,6 +228,53 @@ namespace PREVIEWLib
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809347)]
         void SlideShow();
+
+        [DispId(2)]
+        int printable
+        {
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            set;
+        }
+
+        [DispId(3)]
+        int cxImage
+        {
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            get;
+        }
+
+        [DispId(4)]
+        int cyImage
+        {
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            get;
+        }
+    }
+
+    /// <summary>
+    /// The coclass interface: creating it creates PreviewClass.
+    /// </summary>
+    [ComImport]
+    [Guid("0AE0A2B1-3A34-11D3-9626-00C04F8EEC8C")]
+    [CoClass(typeof(PreviewClass))]
+    public interface Preview : IPreview2, DPreviewEvents_Event
+    {
+    }
+
+    /// <summary>
+    /// The events of DPreviewEvents as .NET events.
+    /// </summary>
+    [ComVisible(false)]
+    [TypeLibType(TypeLibTypeFlags.FHidden)]
+    public interface DPreviewEvents_Event
+    {
+        event DPreviewEvents_OnCloseEventHandler OnClose;
+        event DPreviewEvents_OnPreviewReadyEventHandler OnPreviewReady;
+        event DPreviewEvents_OnErrorEventHandler OnError;
+        event DPreviewEvents_OnBestFitPressEventHandler OnBestFitPress;
+        event DPreviewEvents_OnActualSizePressEventHandler OnActualSizePress;
     }
 
     /// <summary>
@@ -319,5 +366,34 @@ namespace PREVIEWLib
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809347)]
         public virtual extern void SlideShow();
+
+        [DispId(2)]
+        public virtual extern int printable
+        {
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            set;
+        }
+
+        [DispId(3)]
+        public virtual extern int cxImage
+        {
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            get;
+        }
+
+        [DispId(4)]
+        public virtual extern int cyImage
+        {
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            get;
+        }
+
+        public virtual extern event DPreviewEvents_OnCloseEventHandler OnClose;
+        public virtual extern event DPreviewEvents_OnPreviewReadyEventHandler OnPreviewReady;
+        public virtual extern event DPreviewEvents_OnErrorEventHandler OnError;
+        public virtual extern event DPreviewEvents_OnBestFitPressEventHandler OnBestFitPress;
+        public virtual extern event DPreviewEvents_OnActualSizePressEventHandler OnActualSizePress;
     }
 }
