@@ -19,29 +19,29 @@ Public Class Graph
         ' With no data, nothing is drawn and the labels keep their text.
         If values.Count <> 0 Then
             ' scale factors for shifting the values to fit into the graph
-            Dim yscale As Integer
-            Dim xscale As Integer
+            Dim yscale As Double
+            Dim xscale As Double
             Dim usexscale As Decimal
             Dim useyscale As Decimal
             ' index variable, max, min values
             Dim i As Integer = 0
-            Dim max1 As Integer = -10000
-            Dim max2 As Integer = -10000
-            Dim min1 As Integer = 10000
-            Dim min2 As Integer = 10000
+            Dim max1 As Double = -10000
+            Dim max2 As Double = -10000
+            Dim min1 As Double = 10000
+            Dim min2 As Double = 10000
             ' loops through the array to find the max and min values
             While i <> values(0).Count
                 If values(0)(i) > max1 Then
-                    max1 = CInt(values(0)(i))
+                    max1 = values(0)(i)
                 End If
                 If values(0)(i) < min1 Then
-                    min1 = CInt(values(0)(i))
+                    min1 = values(0)(i)
                 End If
                 If values(1)(i) > max2 Then
-                    max2 = CInt(values(1)(i))
+                    max2 = values(1)(i)
                 End If
                 If values(1)(i) < min2 Then
-                    min2 = CInt(values(1)(i))
+                    min2 = values(1)(i)
                 End If
                 i += 1
             End While
@@ -72,8 +72,8 @@ Public Class Graph
             usexscale = CDec(200 / yscale)
             useyscale = CDec(350 / xscale)
             ' distances for shifting the values to fit into the graph
-            Dim ydist As Integer = -min1
-            Dim xdist As Integer = -min2
+            Dim ydist As Double = -min1
+            Dim xdist As Double = -min2
             ' loop through the array
             i = 0
             While i <> values(0).Count
