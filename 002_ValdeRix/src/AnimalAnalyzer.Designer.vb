@@ -82,33 +82,33 @@ Partial Class AnimalAnalyzer
         '
         Me.Label12.Location = New System.Drawing.Point(12, 50)
         Me.Label12.Name = "Label12"
-        Me.Label12.Size = New System.Drawing.Size(62, 13)
+        Me.Label12.Size = New System.Drawing.Size(62, 16)
         Me.Label12.TextAlign = System.Drawing.ContentAlignment.TopRight
         '
         'Label14 (Y min)
         '
-        Me.Label14.Location = New System.Drawing.Point(12, 240)
+        Me.Label14.Location = New System.Drawing.Point(12, 237)
         Me.Label14.Name = "Label14"
-        Me.Label14.Size = New System.Drawing.Size(62, 13)
+        Me.Label14.Size = New System.Drawing.Size(62, 16)
         Me.Label14.TextAlign = System.Drawing.ContentAlignment.TopRight
         '
         'Label13 (X min)
         '
-        Me.Label13.Location = New System.Drawing.Point(80, 258)
+        Me.Label13.Location = New System.Drawing.Point(80, 256)
         Me.Label13.Name = "Label13"
-        Me.Label13.Size = New System.Drawing.Size(62, 13)
+        Me.Label13.Size = New System.Drawing.Size(62, 16)
         '
         'Label11 (X max)
         '
-        Me.Label11.Location = New System.Drawing.Point(371, 258)
+        Me.Label11.Location = New System.Drawing.Point(371, 256)
         Me.Label11.Name = "Label11"
-        Me.Label11.Size = New System.Drawing.Size(62, 13)
+        Me.Label11.Size = New System.Drawing.Size(62, 16)
         Me.Label11.TextAlign = System.Drawing.ContentAlignment.TopRight
         '
         'AnimalAnalyzer
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        ' Not scaled: drawgraph places its dots in a 350 x 200 area.
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(450, 285)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.ComboBox1)
