@@ -5,7 +5,7 @@ Partial Public Class HarvestReport
     Friend WithEvents TextBox58 As System.Windows.Forms.TextBox
 
     'This is the button that runs the report.
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' Ex defaults to False; once any check sets it True, the report is skipped.
         Dim Ex As Boolean
         'TextBox58 is "Date From"
@@ -49,5 +49,34 @@ Partial Public Class HarvestReport
             get_report()
 
         End If
+    End Sub
+
+    'True (the report is skipped) when the box does not hold a date; the message names the field.
+    Private Function DateValidatorBL(ByVal box As TextBox) As Boolean
+        If IsDate(box.Text) Then Return False
+        MsgBox("Invalid Date in " & If(box Is TextBox58, "Date From", "Date To"))
+        Return True
+    End Function
+
+    'Shows the harvest records kept in ValdeRix.xml whose Date falls in the range; "All" leaves that end open.
+    Private Sub get_report()
+        DataSet1.Clear()
+        Try
+            DataSet1.ReadXml(Application.StartupPath & "\ValdeRix.xml")
+        Catch
+        End Try
+        Dim report As DataTable = DataSet1.tblHarvestData.Clone()
+        report.Columns.Add("Location").SetOrdinal(0)
+        For Each row As DataRow In DataSet1.tblHarvestData.Rows
+            ' Dates are kept as yyyyMMdd text (or a date text) and are compared as dates.
+            Dim day As Date
+            Dim known As Boolean = Date.TryParseExact(row("Date") & "", "yyyyMMdd", Nothing, Globalization.DateTimeStyles.None, day) OrElse Date.TryParse(row("Date") & "", day)
+            If (TextBox58.Text = "All" OrElse known AndAlso day.Date >= CDate(TextBox58.Text)) AndAlso (TextBox57.Text = "All" OrElse known AndAlso day.Date <= CDate(TextBox57.Text)) Then
+                report.ImportRow(row)
+                Dim location As DataRow = DataSet1.Location.Rows.Find(row("Location_oID"))
+                If location IsNot Nothing Then report.Rows(report.Rows.Count - 1)("Location") = location("Name")
+            End If
+        Next
+        DataGridView1.DataSource = report
     End Sub
 End Class
