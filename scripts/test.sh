@@ -20,5 +20,8 @@ if [ -z "${DISPLAY:-}" ]; then
   export DISPLAY=:97
   sleep 1
 fi
+# The runner sits beside the tests, so Application.StartupPath (where the program keeps its files)
+# is the tests' own folder.
 cd tests/bin/Debug/net48
-mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe Tests.dll -parallel none
+cp -r ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/. .
+mono xunit.console.exe Tests.dll -parallel none
