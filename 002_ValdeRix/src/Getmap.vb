@@ -257,9 +257,9 @@ Public Class Getmap
             Dim theme As Theme = Nothing
             ' Any type other than "Photo" requests Topo.
             If ddPhoto.Text = "Photo" Then
-                theme = ValdeRix.net.terraservice.Theme.Photo
+                theme = Global.ValdeRix.net.terraservice.Theme.Photo
             Else
-                theme = ValdeRix.net.terraservice.Theme.Topo
+                theme = Global.ValdeRix.net.terraservice.Theme.Topo
             End If
             If Tile Is Nothing Then
                 Dim pl As New Place
