@@ -3,7 +3,7 @@
 ''' chosen in ComboBox1, X in ComboBox2; Graph1 plots them and writes the ranges in Label11-14.
 ''' </summary>
 Public Class AnimalAnalyzer
-    Public DataSet1 As New DataSet1
+    Friend DataSet1 As New DataSet1
 
     Private Sub AnimalAnalyzer_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' A missing or unreadable file leaves no harvest records to graph.
