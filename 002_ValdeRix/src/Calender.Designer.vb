@@ -1,5 +1,18 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class Calender
     Inherits System.Windows.Forms.UserControl
+
+    Private Sub InitializeComponent()
+        Me.DataSet1 = New ValdeRix.DataSet1
+        Me.ComboBox1 = New System.Windows.Forms.ComboBox
+        ReDim Panel(42), Day(42), Note(42), PictureBox(42)
+        For n As Integer = 1 To 42
+            Panel(n) = New System.Windows.Forms.Panel
+            Day(n) = New System.Windows.Forms.Label
+            Note(n) = New System.Windows.Forms.RichTextBox
+            PictureBox(n) = New System.Windows.Forms.PictureBox
+        Next
+    End Sub
 
     Friend WithEvents Note30 As System.Windows.Forms.RichTextBox
     Friend WithEvents Day30 As System.Windows.Forms.Label

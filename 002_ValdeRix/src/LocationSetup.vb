@@ -1,0 +1,3 @@
+Public Class LocationSetup
+    Public cal As Calender
+End Class
