@@ -7,6 +7,7 @@ command -v mono >/dev/null || need="$need mono-complete"
 command -v Xvfb >/dev/null || need="$need xvfb"
 [ -e /usr/lib/libgdiplus.so ] || [ -e /usr/lib/libgdiplus.so.0 ] || ls /usr/lib/*/libgdiplus.so* >/dev/null 2>&1 || need="$need libgdiplus"
 command -v convert >/dev/null || need="$need imagemagick"
+ls /usr/lib/*/libsqlite3.so.0 >/dev/null 2>&1 || need="$need libsqlite3-0"
 if [ -n "$need" ]; then
   apt-get update -qq
   DEBIAN_FRONTEND=noninteractive apt-get install -y -qq $need >/dev/null
@@ -21,4 +22,6 @@ if [ -z "${DISPLAY:-}" ]; then
   sleep 1
 fi
 cd tests/bin/Debug/net48
-mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe Tests.dll -parallel none
+# The runner runs from the tests' folder, which Application.StartupPath then names.
+cp ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/* .
+mono xunit.console.exe Tests.dll -parallel none

@@ -43,6 +43,15 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8731/WSValdeRix.asmx")>  _
+        Public ReadOnly Property AutoUpdate_WSValdeRix_WSValdeRix() As String
+            Get
+                Return CType(Me("AutoUpdate_WSValdeRix_WSValdeRix"), String)
+            End Get
+        End Property
     End Class
 End Namespace
 

@@ -28,7 +28,7 @@ Namespace WSValdeRix
         
         Public Sub New()
             MyBase.New
-            Me.Url = "http://www.valderix.com/webservice/WSValdeRix.asmx"
+            Me.Url = My.MySettings.Default.AutoUpdate_WSValdeRix_WSValdeRix
             If (Me.IsLocalFileSystemWebService(Me.Url) = true) Then
                 Me.UseDefaultCredentials = true
                 Me.useDefaultCredentialsSetExplicitly = false

@@ -1,0 +1,106 @@
+' The club web service as both programs use it, against its stand-in (stubs/ClubServer).
+Public Class ClubServiceTests
+
+    <Fact>
+    Public Sub NewDataSetReaderGivesTheColumnsOfAConnectResult()
+        ClubStandIn.Start()
+        ValdeRix.functions.Connect("", "insert into tblClubsLocation (tblClub_oID, Name, City) values ('901', 'North Field', 'Alton')")
+        ValdeRix.functions.Connect("", "insert into tblClubsLocation (tblClub_oID, Name, City) values ('901', 'Creek', 'Bly')")
+
+        Dim x As ArrayList = ValdeRix.functions.NewDataSetReader(ValdeRix.functions.Connect("", "select oID, Name, City from tblClubsLocation where tblClub_oID = '901' order by oID"))
+
+        Assert.Equal(3, x.Count)
+        Assert.Equal(3, x(0).Count)
+        Assert.Equal("North Field", x(1)(1))
+        Assert.Equal("Creek", x(1)(2))
+        Assert.Equal("Bly", x(2)(2))
+        Assert.True(x(0)(2) > x(0)(1))
+        Dim none As ArrayList = ValdeRix.functions.NewDataSetReader(ValdeRix.functions.Connect("", "select oID from tblClubsLocation where tblClub_oID = '902'"))
+        Assert.Equal(1, none(0).Count)
+    End Sub
+
+    ' AutoUpdate.exe runs from a folder of its own: same.txt carries the listed date and stays,
+    ' new.txt is older and is fetched and stamped, ..\outside.txt would land outside and is skipped.
+    <Fact>
+    Public Sub AutoUpdateFetchesAndStampsOnlyTheChangedFiles()
+        Dim server As String = ClubStandIn.Start()
+        Directory.CreateDirectory(Path.Combine(server, "D", "ValdeRix"))
+        File.WriteAllText(Path.Combine(server, "D", "ValdeRix", "same.txt"), "server same")
+        File.WriteAllText(Path.Combine(server, "D", "ValdeRix", "new.txt"), "server new")
+        File.WriteAllText(Path.Combine(server, "D", "outside.txt"), "server outside")
+        ValdeRix.functions.Connect("", "insert into tblFileUpdate (FileName, CreationDate) values ('same.txt', '2024-03-05 14:30:00')")
+        ValdeRix.functions.Connect("", "insert into tblFileUpdate (FileName, CreationDate) values ('..\outside.txt', '2024-03-05 14:30:00')")
+        ValdeRix.functions.Connect("", "insert into tblFileUpdate (FileName, CreationDate) values ('new.txt', '2024-03-06 09:15:00')")
+
+        Dim root As String = Path.Combine(Path.GetTempPath(), "au-" & Guid.NewGuid().ToString("N"))
+        Dim app As String = Path.Combine(root, "app")
+        Directory.CreateDirectory(app)
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "AutoUpdate.exe"), Path.Combine(app, "AutoUpdate.exe"))
+        File.WriteAllText(Path.Combine(app, "AutoUpdate.exe.config"),
+            "<?xml version=""1.0""?><configuration><configSections><sectionGroup name=""applicationSettings"" type=""System.Configuration.ApplicationSettingsGroup, System""><section name=""AutoUpdate.My.MySettings"" type=""System.Configuration.ClientSettingsSection, System"" /></sectionGroup></configSections>" &
+            "<applicationSettings><AutoUpdate.My.MySettings><setting name=""AutoUpdate_WSValdeRix_WSValdeRix"" serializeAs=""String""><value>" & ClubStandIn.Url & "</value></setting></AutoUpdate.My.MySettings></applicationSettings></configuration>")
+        File.WriteAllText(Path.Combine(app, "same.txt"), "local same")
+        File.SetLastWriteTime(Path.Combine(app, "same.txt"), New Date(2024, 3, 5, 14, 30, 0))
+        File.WriteAllText(Path.Combine(app, "new.txt"), "local old")
+        File.SetLastWriteTime(Path.Combine(app, "new.txt"), New Date(2020, 1, 1, 8, 0, 0))
+
+        Dim psi As New System.Diagnostics.ProcessStartInfo("mono", "AutoUpdate.exe")
+        psi.WorkingDirectory = app
+        psi.UseShellExecute = False
+        psi.EnvironmentVariables("MONO_IOMAP") = "all"
+        Dim p As System.Diagnostics.Process = System.Diagnostics.Process.Start(psi)
+        Try
+            ' The rows go in order, so once new.txt carries its date the pass is through.
+            Dim until As Date = Now.AddSeconds(60)
+            While File.GetLastWriteTime(Path.Combine(app, "new.txt")) <> New Date(2024, 3, 6, 9, 15, 0) AndAlso Now < until
+                System.Threading.Thread.Sleep(200)
+            End While
+        Finally
+            p.Kill()
+            p.WaitForExit()
+        End Try
+
+        Assert.Equal("server new", File.ReadAllText(Path.Combine(app, "new.txt")))
+        Assert.Equal(New Date(2024, 3, 6, 9, 15, 0), File.GetLastWriteTime(Path.Combine(app, "new.txt")))
+        Assert.Equal("local same", File.ReadAllText(Path.Combine(app, "same.txt")))
+        Assert.False(File.Exists(Path.Combine(root, "outside.txt")))
+        Directory.Delete(root, True)
+    End Sub
+
+    ' The photo upload lands under the server's folder; a path climbing out of it is refused.
+    <Fact>
+    Public Sub SendFilesToServerWritesNothingOutsideTheServerFolder()
+        Dim server As String = ClubStandIn.Start()
+        Dim local As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".jpg")
+        File.WriteAllBytes(local, New Byte() {1, 2, 3})
+
+        ValdeRix.functions.SendFilesToServer(local, "C:\Inetpub\ValdeRix\MemberPhotos\17Buck_1.jpg", False)
+        Assert.ThrowsAny(Of Exception)(Sub() ValdeRix.functions.SendFilesToServer(local, "C:\Inetpub\ValdeRix\MemberPhotos\..\..\..\..\..\escape.jpg", False))
+
+        Assert.Equal(New Byte() {1, 2, 3}, File.ReadAllBytes(Path.Combine(server, "C", "Inetpub", "ValdeRix", "MemberPhotos", "17Buck_1.jpg")))
+        Assert.False(File.Exists(Path.Combine(Path.GetDirectoryName(server), "escape.jpg")))
+        File.Delete(local)
+    End Sub
+End Class
+
+' The club stand-in, started once in this process on a free port with an empty data folder;
+' ValdeRix's club setting points at it.
+Friend Module ClubStandIn
+    Private service As ClubServer.ClubService
+    Friend Url As String
+
+    Friend Function Start() As String
+        If service Is Nothing Then
+            Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+            l.Start()
+            Dim port As Integer = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+            l.Stop()
+            service = New ClubServer.ClubService(Path.Combine(Path.GetTempPath(), "club-" & Guid.NewGuid().ToString("N"), "data"))
+            service.Start(port)
+            AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() Directory.Delete(Path.GetDirectoryName(service.DataFolder), True)
+            Url = "http://127.0.0.1:" & port & "/WSValdeRix.asmx"
+            Global.ValdeRix.My.MySettings.Default("ValdeRix_wsvalderix_WSValdeRix") = Url
+        End If
+        Return service.DataFolder
+    End Function
+End Module
