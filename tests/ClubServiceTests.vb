@@ -81,6 +81,26 @@ Public Class ClubServiceTests
         Assert.False(File.Exists(Path.Combine(Path.GetDirectoryName(server), "escape.jpg")))
         File.Delete(local)
     End Sub
+
+    ' Each name in addlist: the server's SubReports\<name> folder comes down into SubReports\<name>;
+    ' the form does its work in Load and closes itself.
+    <Fact>
+    Public Sub BannerDownloadFetchesTheNamedReportFolder()
+        Dim server As String = ClubStandIn.Start()
+        Dim folder As String = Path.Combine(server, "C", "FTP.ValdeRix", "SubReports", "Whitetail")
+        Directory.CreateDirectory(folder)
+        File.WriteAllBytes(Path.Combine(folder, "banner.jpg"), New Byte() {9, 8, 7})
+        File.WriteAllText(Path.Combine(folder, "notes.txt"), "club notes")
+
+        Dim f As New ValdeRix.BannerDownload
+        f.addlist = New ArrayList From {"Whitetail"}
+        f.ShowDialog()
+
+        Dim local As String = Path.Combine(System.Windows.Forms.Application.StartupPath, "SubReports", "Whitetail")
+        Assert.Equal(New Byte() {9, 8, 7}, File.ReadAllBytes(Path.Combine(local, "banner.jpg")))
+        Assert.Equal("club notes", File.ReadAllText(Path.Combine(local, "notes.txt")))
+        Directory.Delete(Path.Combine(System.Windows.Forms.Application.StartupPath, "SubReports"), True)
+    End Sub
 End Class
 
 ' The club stand-in, started once in this process on a free port with an empty data folder;

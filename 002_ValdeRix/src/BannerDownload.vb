@@ -24,9 +24,9 @@ Public Class BannerDownload
             Dim i_countimg As Integer
             For i_countimg = 0 To pic1(0).Length
                 Try
-                    ' The trailing backslash makes the prefix test match whole folders: "A\"
+                    ' The trailing separator makes the prefix test match whole folders: "A\"
                     ' rejects "A2\x".
-                    Dim dirPath As String = IO.Path.GetFullPath(Application.StartupPath & "\SubReports\" & addlist(i_count)).TrimEnd("\"c) & "\"
+                    Dim dirPath As String = IO.Path.GetFullPath(Application.StartupPath & "\SubReports\" & addlist(i_count)).TrimEnd(IO.Path.DirectorySeparatorChar) & IO.Path.DirectorySeparatorChar
                     Dim filePath As String = IO.Path.GetFullPath(dirPath & pic1(1)(i_countimg))
                     ' Names that resolve outside the item folder are skipped.
                     If filePath.StartsWith(dirPath, StringComparison.OrdinalIgnoreCase) Then
