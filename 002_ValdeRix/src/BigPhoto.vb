@@ -8,7 +8,7 @@ Public Class BigPhoto
         Else
             Try
                 Dim fs As New IO.FileStream(PicPath, IO.FileMode.Open, IO.FileAccess.Read)
-                PictureBox1.Image = System.Drawing.Image.FromStream(fs)
+                PictureBox1.Image = New Bitmap(System.Drawing.Image.FromStream(fs))
                 fs.Close()
             Catch
                 ' Any failure to open or decode the file falls back to the same placeholder.

@@ -73,7 +73,7 @@ Public Class Photo
                 Me.ListView1.StateImageList = Me.SmallImageList
                 Me.ListView1.SmallImageList = Me.SmallImageList
                 Me.ListView1.LargeImageList = Me.SmallImageList
-                Dim file() As String = Split(Files(X), "\")
+                Dim file() As String = Split(Replace(Files(X), "/", "\"), "\")
                 ' Thumbnail keys are the list position plus the file name, e.g. "3IMG_0042.JPG".
                 ' Only the view menu handlers clear the image list, so a key already present is
                 ' reused instead of loading the file again, even after a folder change.
@@ -93,9 +93,9 @@ Public Class Photo
     End Sub
     Private Sub ListView1_AfterLabelEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.LabelEditEventArgs) Handles ListView1.AfterLabelEdit
         'Renames the pictures in the list view
-        Dim TNode As ListViewItem = Me.ListView1.SelectedItems(0)
         Try
-            Dim name = Split(TNode.Name, "\")
+            Dim TNode As ListViewItem = Me.ListView1.SelectedItems(0)
+            Dim name = Split(Replace(TNode.Name, "/", "\"), "\")
             Dim oldname = name(name.Length - 1)
             ' The file is moved before Name and Text change, so a failed move leaves the item as
             ' it was. A cancelled edit gives a null Label, which throws here and is swallowed.
@@ -167,7 +167,7 @@ check:      While True
         Start = Cal.DataSet1.tblStaticInfo.Rows(0).Item(0)
         ' Root Text is the last path segment and Name the full path, e.g. "C:\Cams\North" shows
         ' "North". A drive root such as "C:\" ends in "\" and gives an empty label.
-        Dim file() As String = Split(Start, "\")
+        Dim file() As String = Split(Replace(Start, "/", "\"), "\")
         Me.TreeView1.Nodes.Add(file(file.Length - 1))
         Me.TreeView1.Nodes(0).Name = Start
         Try
@@ -176,13 +176,13 @@ check:      While True
             ' box; deeper levels are filled in by AfterSelect.
             Dim Folders As String() = IO.Directory.GetDirectories(Start)
             For i As Integer = 0 To Folders.Length - 1
-                Dim file2() As String = Split(Folders(i), "\")
+                Dim file2() As String = Split(Replace(Folders(i), "/", "\"), "\")
                 Me.TreeView1.Nodes(0).Nodes.Add(i, file2(file2.Length - 1))
                 Me.TreeView1.Nodes(0).Nodes(i).Name = Folders(i)
                 If Me.TreeView1.Nodes(0).Nodes(i).Nodes.Count = 0 Then
                     Dim Folders2 As String() = IO.Directory.GetDirectories(Me.TreeView1.Nodes(0).Nodes(i).Name)
                     For j As Integer = 0 To Folders2.Length - 1
-                        Dim file3() As String = Split(Folders2(j), "\")
+                        Dim file3() As String = Split(Replace(Folders2(j), "/", "\"), "\")
                         Me.TreeView1.Nodes(0).Nodes(i).Nodes.Add(j, file3(file3.Length - 1))
                         Me.TreeView1.Nodes(0).Nodes(i).Nodes(j).Name = Folders2(j)
                     Next
@@ -190,14 +190,14 @@ check:      While True
             Next
         Catch : GoTo check
         End Try
-        ' Nodes.Clear dropped the selection; selecting the root raises AfterSelect, which loads
-        ' its photos.
-        If Me.TreeView1.SelectedNode Is Nothing Then Me.TreeView1.SelectedNode = Me.TreeView1.Nodes(0)
+        ' Nodes.Clear dropped the selection (Mono leaves the removed node there, out of any tree);
+        ' selecting the root raises AfterSelect, which loads its photos.
+        If Me.TreeView1.SelectedNode Is Nothing OrElse Me.TreeView1.SelectedNode.TreeView Is Nothing Then Me.TreeView1.SelectedNode = Me.TreeView1.Nodes(0)
     End Sub
     Private Sub TreeView1_AfterLabelEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.NodeLabelEditEventArgs) Handles TreeView1.AfterLabelEdit
         Dim TNode As TreeNode = Me.TreeView1.SelectedNode
         Try
-            Dim name = Split(TNode.Name, "\")
+            Dim name = Split(Replace(TNode.Name, "/", "\"), "\")
             Dim oldname = name(name.Length - 1)
             ' Same order for folders: the directory moves first, and a cancelled edit throws on
             ' the null Label and is ignored.
@@ -221,7 +221,7 @@ check:      While True
                     If Me.TreeView1.SelectedNode.Nodes(i).Nodes.Count = 0 Then
                         Dim Folders2 As String() = IO.Directory.GetDirectories(Me.TreeView1.SelectedNode.Nodes(i).Name)
                         For j As Integer = 0 To Folders2.Length - 1
-                            Dim file3() As String = Split(Folders2(j), "\")
+                            Dim file3() As String = Split(Replace(Folders2(j), "/", "\"), "\")
                             Me.TreeView1.SelectedNode.Nodes(i).Nodes.Add(j, file3(file3.Length - 1))
                             Me.TreeView1.SelectedNode.Nodes(i).Nodes(j).Name = Folders2(j)
                         Next
@@ -364,7 +364,7 @@ check:      While True
             'up the file path and assign the image to the variable
             'oldfileN(). then past it into the directory.
             For X = 0 To CopyArray.Count - 1
-                oldfileN = Split(CopyArray(X).Name, "\")
+                oldfileN = Split(Replace(CopyArray(X).Name, "/", "\"), "\")
                 ' File.Copy does not overwrite, so a name already in the target folder throws;
                 ' files copied before it remain and the list is not reloaded.
                 File.Copy(CopyArray(X).Name, Me.TreeView1.SelectedNode.Name & "\" & oldfileN(oldfileN.Length - 1))
@@ -429,7 +429,7 @@ check:      While True
         ' moves.
         Dim myNode As TreeNode = CType(sender, TreeView).GetNodeAt(loc)
         For X = 0 To CopyArray.Count - 1
-            Dim filePart() As String = Split(CopyArray(X).Name, "\")
+            Dim filePart() As String = Split(Replace(CopyArray(X).Name, "/", "\"), "\")
             Try
                 File.Move(CopyArray(X).Name, myNode.Name & "\" & filePart(filePart.Length - 1))
             Catch
