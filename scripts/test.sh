@@ -21,6 +21,8 @@ if [ -z "${DISPLAY:-}" ]; then
   export DISPLAY=:97
   sleep 1
 fi
+# The stand-in programs the code starts (stubs/bin: explorer.exe, jdo.exe) come first on PATH.
+export PATH="$PWD/stubs/bin:$PATH"
 # The runner sits beside the tests, so Application.StartupPath (where the program keeps its files)
 # is the tests' own folder.
 cd tests/bin/Debug/net48
