@@ -44,6 +44,9 @@ Partial Public Class frmMain
         Me.mnuPrint = New System.Windows.Forms.MenuItem
         Me.mnuEdit = New System.Windows.Forms.MenuItem
         Me.mnuUndo = New System.Windows.Forms.MenuItem
+        Me.mnuTools = New System.Windows.Forms.MenuItem
+        Me.mnuCalendar = New System.Windows.Forms.MenuItem
+        Me.mnuJWLsite = New System.Windows.Forms.MenuItem
         Me.OpenFileDialog1 = New System.Windows.Forms.OpenFileDialog
         Me.Label3 = New System.Windows.Forms.Label
         Me.txtThickness = New System.Windows.Forms.TextBox
@@ -243,7 +246,7 @@ Partial Public Class frmMain
         '
         'MainMenu1
         '
-        Me.MainMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuFile, Me.mnuEdit})
+        Me.MainMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuFile, Me.mnuEdit, Me.mnuTools})
         '
         'mnuFile
         '
@@ -307,6 +310,22 @@ Partial Public Class frmMain
         Me.mnuUndo.Index = 0
         Me.mnuUndo.Shortcut = System.Windows.Forms.Shortcut.CtrlZ
         Me.mnuUndo.Text = "Undo"
+        '
+        'mnuTools
+        '
+        Me.mnuTools.Index = 2
+        Me.mnuTools.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuCalendar, Me.mnuJWLsite})
+        Me.mnuTools.Text = "&Tools"
+        '
+        'mnuCalendar
+        '
+        Me.mnuCalendar.Index = 0
+        Me.mnuCalendar.Text = "&Calendar..."
+        '
+        'mnuJWLsite
+        '
+        Me.mnuJWLsite.Index = 1
+        Me.mnuJWLsite.Text = "Paint Tools &Web Site"
         '
         'OpenFileDialog1
         '
@@ -709,6 +728,7 @@ Partial Public Class frmMain
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.tbTransparency)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.Menu = Me.MainMenu1
         Me.MinimumSize = New System.Drawing.Size(358, 376)
         Me.Name = "frmMain"
         Me.SizeGripStyle = System.Windows.Forms.SizeGripStyle.Show

@@ -173,6 +173,9 @@ Partial Public Class frmMain
     Friend WithEvents ColorDialog1 As System.Windows.Forms.ColorDialog
     Friend WithEvents mnuEdit As System.Windows.Forms.MenuItem
     Friend WithEvents mnuUndo As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuTools As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuCalendar As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuJWLsite As System.Windows.Forms.MenuItem
     Friend WithEvents picTransPreview As System.Windows.Forms.PictureBox
     Friend WithEvents mnuSave As System.Windows.Forms.MenuItem
     Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog

@@ -5,7 +5,7 @@ Module modMain
         ' Visual styles must be enabled before the first form is created.
         Application.EnableVisualStyles()
         Application.DoEvents()
-        Application.Run(New frmMain)
+        Application.Run(New frmMain With {.Cal = New Calender})
     End Sub
 
     Public Sub OpenJWLsite()
