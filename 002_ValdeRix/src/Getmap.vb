@@ -379,9 +379,9 @@ Public Class Getmap
             ProgressBar1.Visible = False
             If Not Save = "" Then
                 If Microsoft.VisualBasic.Right(Save, 4).ToLower = ".jpg" Then
-                    pic.Save(Save)
+                    pic.Save(Replace(Save, "\", "/"))
                 Else
-                    pic.Save(Save & ".jpg")
+                    pic.Save(Replace(Save, "\", "/") & ".jpg")
                 End If
             End If
 

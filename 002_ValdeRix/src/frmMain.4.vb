@@ -334,7 +334,7 @@ Partial Public Class frmMain
         '
         Me.Label3.Location = New System.Drawing.Point(29, 78)
         Me.Label3.Name = "Label3"
-        Me.Label3.Size = New System.Drawing.Size(43, 13)
+        Me.Label3.Size = New System.Drawing.Size(43, 14)
         Me.Label3.TabIndex = 12
         Me.Label3.Text = "Color Z"
         '
@@ -350,7 +350,7 @@ Partial Public Class frmMain
         '
         Me.Label2.Location = New System.Drawing.Point(75, 72)
         Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(56, 13)
+        Me.Label2.Size = New System.Drawing.Size(56, 14)
         Me.Label2.TabIndex = 10
         Me.Label2.Text = "Thickness"
         '
@@ -358,7 +358,7 @@ Partial Public Class frmMain
         '
         Me.Label1.Location = New System.Drawing.Point(189, 72)
         Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(108, 13)
+        Me.Label1.Size = New System.Drawing.Size(108, 14)
         Me.Label1.TabIndex = 9
         Me.Label1.Text = "Transparency 100%"
         '
@@ -515,7 +515,7 @@ Partial Public Class frmMain
         '
         Me.Label4.Location = New System.Drawing.Point(384, 73)
         Me.Label4.Name = "Label4"
-        Me.Label4.Size = New System.Drawing.Size(44, 13)
+        Me.Label4.Size = New System.Drawing.Size(44, 14)
         Me.Label4.TabIndex = 21
         Me.Label4.Text = "Color Z"
         '
@@ -523,7 +523,7 @@ Partial Public Class frmMain
         '
         Me.Label6.Location = New System.Drawing.Point(481, 73)
         Me.Label6.Name = "Label6"
-        Me.Label6.Size = New System.Drawing.Size(108, 13)
+        Me.Label6.Size = New System.Drawing.Size(108, 14)
         Me.Label6.TabIndex = 19
         Me.Label6.Text = "Transparency 100%"
         '

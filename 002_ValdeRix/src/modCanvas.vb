@@ -153,7 +153,7 @@ DoOpen_Load:
         If UseDefaultImage Then
             LoaderBMP = My.Resources.DefaultMap
         Else
-            LoaderBMP = New Bitmap(OFD.FileName)
+            LoaderBMP = New Bitmap(Replace(OFD.FileName, "\", "/"))
         End If
         ' Graphics.FromImage throws on indexed pixel formats, so 8-bit images are redrawn onto a
         ' 24bpp canvas that can be drawn on.
@@ -233,7 +233,7 @@ DoOpen_Error:
             Owner.Text = "ValdeRixMapper - Saving File..."
             ' Always written as JPEG whatever extension is typed. Apostrophes are removed here
             ' too, so the file on disk can differ from the name entered.
-            CanvasBMP.Save(Replace(SFD.FileName, "'", ""), Imaging.ImageFormat.Jpeg)
+            CanvasBMP.Save(Replace(Replace(SFD.FileName, "'", ""), "\", "/"), Imaging.ImageFormat.Jpeg)
             Owner.Text = "ValdeRixMapper - " & IO.Path.GetFileNameWithoutExtension(Replace(SFD.FileName, "'", ""))
             FileName = IO.Path.GetFileNameWithoutExtension(Replace(SFD.FileName, "'", ""))
             FilePath = IO.Path.GetFullPath(Replace(SFD.FileName, "'", ""))
