@@ -316,6 +316,7 @@ Partial Public Class frmMain
     Private Sub mnuNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNew.Click
         Dim Getmap As New Getmap
         Getmap.ShowDialog(Me)
+        Getmap.Dispose()
         ' An empty MapImg means no map was chosen, so nothing changes.
         If Not MapImg = "" Then
             Me.mnuClose.PerformClick()
