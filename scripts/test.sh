@@ -15,10 +15,12 @@ fi
 dotnet build ValdeRix.sln -nologo -v q
 export MONO_IOMAP=all
 if [ -z "${DISPLAY:-}" ]; then
-  Xvfb :97 -screen 0 1280x1024x24 >/dev/null 2>&1 &
+  d=97
+  while [ -e /tmp/.X11-unix/X$d ] || [ -e /tmp/.X$d-lock ]; do d=$((d + 1)); done
+  Xvfb :$d -screen 0 1280x1024x24 >/dev/null 2>&1 &
   xvfb=$!
   trap 'kill $xvfb 2>/dev/null || true' EXIT
-  export DISPLAY=:97
+  export DISPLAY=:$d
   sleep 1
 fi
 # The runner sits beside the tests, so Application.StartupPath (where the program keeps its files)
