@@ -2,16 +2,7 @@
 # Installs what is missing, builds every project and runs every test under Xvfb.
 set -euo pipefail
 cd "$(dirname "$0")/.."
-need=""
-command -v mono >/dev/null || need="$need mono-complete"
-command -v Xvfb >/dev/null || need="$need xvfb"
-[ -e /usr/lib/libgdiplus.so ] || [ -e /usr/lib/libgdiplus.so.0 ] || ls /usr/lib/*/libgdiplus.so* >/dev/null 2>&1 || need="$need libgdiplus"
-command -v convert >/dev/null || need="$need imagemagick"
-ls /usr/lib/*/libsqlite3.so.0 >/dev/null 2>&1 || need="$need libsqlite3-0"
-if [ -n "$need" ]; then
-  apt-get update -qq
-  DEBIAN_FRONTEND=noninteractive apt-get install -y -qq $need >/dev/null
-fi
+bash scripts/install.sh
 dotnet build ValdeRix.sln -nologo -v q
 export MONO_IOMAP=all
 if [ -z "${DISPLAY:-}" ]; then
