@@ -3,6 +3,28 @@ Imports System.Windows.Forms
 Imports ValdeRix
 
 Public Class CalenderTests
+    Implements IDisposable
+
+    ' The program keeps ValdeRix.xml and, on first use, the calendar file beside itself.
+    Private ReadOnly Xml As String = Path.Combine(Application.StartupPath, "ValdeRix.xml")
+    Private ReadOnly CalFile As String = Path.Combine(Application.StartupPath, "Calender.xml")
+
+    ' Writes ValdeRix.xml with these SightCond rows (date, DateInfo) and loads it into a calendar.
+    Private Function Loaded(ByVal data As DataSet1, ByVal ParamArray conds() As String) As Calender
+        For i As Integer = 0 To conds.Length - 1 Step 2
+            data.SightCond.Rows.Add(Nothing, 1, conds(i), conds(i + 1))
+        Next
+        data.WriteXml(Xml)
+        Dim cal As New Calender
+        cal.Reload_database()
+        Return cal
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        File.Delete(Xml)
+        File.Delete(CalFile)
+    End Sub
+
     <Fact>
     Public Sub SunTimesGivesLocalSunriseAndSunsetOrNoSunrise()
         ' Greenwich on 21 June 2024: sunrise 3:43, sunset 20:21 UTC.
@@ -18,36 +40,26 @@ Public Class CalenderTests
 
     <Fact>
     Public Sub NoteTypedIntoADayIsKeptInTheCalendarFileAndRemovedWhenEmptied()
-        Dim xml As String = Application.StartupPath & "\ValdeRix.xml"
-        Dim hadXml As Boolean = File.Exists(xml)
-        ' On first use the calendar file is made beside the program (here the test runner).
-        Dim calFile As String = Application.StartupPath & "\Calender.xml"
-        Dim hadFile As Boolean = File.Exists(calFile)
         Using form As New Form, cal As New Calender
-            Try
-                cal.Month = #1/15/2024#
-                form.Controls.Add(cal)
-                form.Show()
-                Assert.Equal(calFile, cal.DataSet1.tblCalFile.FindByoID(1)(1))
-                ' Cell 20 is Friday 19 January (the weeks start Sunday 31 December).
-                cal.Note(20).Focus()
-                cal.Note(20).Text = "Doe x2 at the creek"
-                Assert.Equal(Color.Yellow, cal.Note(20).BackColor)
-                cal.Reload_database()
-                cal.Month = #2/1/2024#
-                cal.Reload_Cal(False, False, False)
-                cal.Month = #1/3/2024#
-                cal.Reload_Cal(False, False, False)
-                Assert.Equal("Doe x2 at the creek", cal.Note(20).Text)
-                Assert.Equal("20240119", CalData.tbldata.Rows(0)("Date"))
-                cal.Note(20).Focus()
-                cal.Note(20).Text = ""
-                cal.Reload_database()
-                Assert.Equal(0, CalData.tbldata.Rows.Count)
-            Finally
-                If Not hadFile Then File.Delete(calFile)
-                If Not hadXml Then File.Delete(xml)
-            End Try
+            cal.Month = #1/15/2024#
+            form.Controls.Add(cal)
+            form.Show()
+            Assert.True(File.Exists(CalFile))
+            ' Cell 20 is Friday 19 January (the weeks start Sunday 31 December).
+            cal.Note(20).Focus()
+            cal.Note(20).Text = "Doe x2 at the creek"
+            Assert.Equal(Color.Yellow, cal.Note(20).BackColor)
+            cal.Reload_database()
+            cal.Month = #2/1/2024#
+            cal.Reload_Cal(False, False, False)
+            cal.Month = #1/3/2024#
+            cal.Reload_Cal(False, False, False)
+            Assert.Equal("Doe x2 at the creek", cal.Note(20).Text)
+            Assert.Equal("20240119", CalData.tbldata.Rows(0)("Date"))
+            cal.Note(20).Focus()
+            cal.Note(20).Text = ""
+            cal.Reload_database()
+            Assert.Equal(0, CalData.tbldata.Rows.Count)
         End Using
     End Sub
 
@@ -68,11 +80,11 @@ Public Class CalenderTests
 
     <Fact>
     Public Sub HtmlgetGivesEachTimeSlotsShareOfTheGroupsSightings()
-        Using cal As New Calender
-            Dim cond As DataRow = cal.DataSet1.SightCond.Rows.Add(Nothing, 1, "20240112", "1;1")
-            For Each t As Date In {#1/1/2006 6:30:00 AM#, #1/1/2006 7:00:00 AM#, #1/1/2006 9:00:00 AM#, #1/1/2006 1:00:00 PM#, #1/1/2006 7:00:00 PM#}
-                cal.DataSet1.Sightings.Rows.Add(Nothing, cond("oID"), 1, "20240112", t)
-            Next
+        Dim data As New DataSet1
+        For Each t As Date In {#1/1/2006 6:30:00 AM#, #1/1/2006 7:00:00 AM#, #1/1/2006 9:00:00 AM#, #1/1/2006 1:00:00 PM#, #1/1/2006 7:00:00 PM#}
+            data.Sightings.Rows.Add(Nothing, 1, 1, "20240112", t)
+        Next
+        Using cal As Calender = Loaded(data, "20240112", "1;1")
             Dim html As String = cal.htmlget("1")
             Assert.Contains("<tr><td>VE</td><td>50</td><td></td>", html)
             Assert.Contains("<tr><td>MM</td><td>25</td>", html)
@@ -83,13 +95,14 @@ Public Class CalenderTests
 
     <Fact>
     Public Sub FixdataWritesEachDaysScoreIntoColumn25()
-        Using cal As New Calender
-            For Each d As String In {"20240126", "20240124", "20240125", "20240125"}
-                cal.DataSet1.SightCond.Rows.Add(Nothing, 1, d, "1;1")
-            Next
+        Dim data As New DataSet1
+        data.Location.Rows.Add()
+        Using cal As Calender = Loaded(data, "20240126", "1;1", "20240124", "1;1", "20240125", "1;1", "20240125", "1;2")
             cal.fixdata()
-            Dim scores() As Object = {cal.DataSet1.SightCond.Rows(0)(25), cal.DataSet1.SightCond.Rows(1)(25), cal.DataSet1.SightCond.Rows(2)(25), cal.DataSet1.SightCond.Rows(3)(25)}
-            Assert.Equal(New Object() {"3", "1", "4", "4"}, scores)
         End Using
+        Dim back As New DataSet1
+        back.ReadXml(Xml)
+        Dim scores() As Object = {back.SightCond.Rows(0)(25), back.SightCond.Rows(1)(25), back.SightCond.Rows(2)(25), back.SightCond.Rows(3)(25)}
+        Assert.Equal(New Object() {"3", "1", "4", "4"}, scores)
     End Sub
 End Class
