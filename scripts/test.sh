@@ -3,6 +3,11 @@
 set -euo pipefail
 cd "$(dirname "$0")/.."
 bash scripts/install.sh
+# The print test needs a printer: where the machine has none, the PDF printer of
+# start-printer.sh (its cupsd is stopped at the end when it was started here).
+cups=$(bash scripts/start-printer.sh)
+xvfb=""
+trap '[ -z "$xvfb" ] || kill $xvfb 2>/dev/null; [ -z "$cups" ] || kill $(pgrep -x cupsd) 2>/dev/null || true' EXIT
 dotnet build ValdeRix.sln -nologo -v q
 export MONO_IOMAP=all
 if [ -z "${DISPLAY:-}" ]; then
@@ -10,7 +15,6 @@ if [ -z "${DISPLAY:-}" ]; then
   while [ -e /tmp/.X11-unix/X$d ] || [ -e /tmp/.X$d-lock ]; do d=$((d + 1)); done
   Xvfb :$d -screen 0 1280x1024x24 >/dev/null 2>&1 &
   xvfb=$!
-  trap 'kill $xvfb 2>/dev/null || true' EXIT
   export DISPLAY=:$d
   sleep 1
 fi

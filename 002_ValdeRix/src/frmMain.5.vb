@@ -314,6 +314,7 @@ Partial Public Class frmMain
 
 
     Private Sub mnuNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNew.Click
+        MapImg = ""
         Dim Getmap As New Getmap
         Getmap.ShowDialog(Me)
         Getmap.Dispose()
