@@ -5,7 +5,7 @@ cd "$(dirname "$0")/.."
 bash scripts/install.sh
 # The print test needs a printer: where the machine has none, the PDF printer of
 # start-printer.sh (its cupsd is stopped at the end when it was started here).
-cups=$(bash scripts/start-printer.sh)
+cups=$(bash scripts/start-printer.sh) || echo "no printer: the print test will fail"
 xvfb=""
 trap '[ -z "$xvfb" ] || kill $xvfb 2>/dev/null; [ -z "$cups" ] || kill $(pgrep -x cupsd) 2>/dev/null || true' EXIT
 dotnet build ValdeRix.sln -nologo -v q

@@ -348,7 +348,7 @@ Public Class MapperTests
 
     <Fact>
     Public Sub NewMapFromGetmapByCityAndByLatitudeLongitudeMovedZoomedAndSaved()
-        Dim byCity, byPoint, moved, zoomed As Bitmap
+        Dim byCity As Bitmap = Nothing, byPoint As Bitmap = Nothing, moved As Bitmap = Nothing, zoomed As Bitmap = Nothing
         NewMap(Sub(f)
                    f.Controls.Find("txtCity", True)(0).Text = "Bozeman"
                    f.Controls.Find("txtState", True)(0).Text = "MT"
