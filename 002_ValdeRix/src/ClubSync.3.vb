@@ -207,7 +207,6 @@ Partial Public Class ClubSync
                 If CheckBox1.Checked Then
 
                     ValdeRixData.Location.FindByoID(tblloc(tblloccounter)("oID")).Delete()
-                    tblloccounter = tblloccounter - 1
 
                     ProgressBar2.Maximum = tblloc.Count
                     ProgressBar2.Value = tblloccounter

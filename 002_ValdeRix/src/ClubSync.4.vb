@@ -38,7 +38,7 @@ Partial Public Class ClubSync
 
         End If
     End Sub
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         ' LimeGreen is the only on/off state these toggles keep; Nothing resets BackColor to
         ' Color.Empty, the default look.
         If Button5.BackColor = Color.LimeGreen Then
@@ -48,7 +48,7 @@ Partial Public Class ClubSync
         End If
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         If Button4.BackColor = Color.LimeGreen Then
             Button4.BackColor = Nothing
         Else
@@ -56,7 +56,7 @@ Partial Public Class ClubSync
         End If
     End Sub
 
-    Private Sub CheckedListBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckedListBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckedListBox1.SelectedIndexChanged
         checklistbox()
     End Sub
     ''' <summary>
@@ -83,7 +83,7 @@ Partial Public Class ClubSync
         End If
     End Sub
 
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         ' Button7 gates Button1 and Button5: switching it off clears and disables both, switching
         ' it on only enables them, still off.
         If Button7.BackColor = Color.LimeGreen Then
@@ -99,7 +99,7 @@ Partial Public Class ClubSync
         End If
     End Sub
 
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         ' Same gating as Button7, for Button2 and Button4.
         If Button6.BackColor = Color.LimeGreen Then
             Button6.BackColor = Nothing
@@ -115,7 +115,7 @@ Partial Public Class ClubSync
 
     End Sub
 
-    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         If Button8.BackColor = Color.LimeGreen Then
             Button8.BackColor = Nothing
         Else
@@ -123,11 +123,11 @@ Partial Public Class ClubSync
         End If
     End Sub
 
-    Private Sub PictureBox10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox10.Click
         soundclick(play, WinMP, PictureBox10, "\Audio\sync.mp3")
     End Sub
 
-    Private Sub WinMP_PlayStateChange(ByVal sender As Object, ByVal e As AxWMPLib._WMPOCXEvents_PlayStateChangeEvent)
+    Private Sub WinMP_PlayStateChange(ByVal sender As Object, ByVal e As AxWMPLib._WMPOCXEvents_PlayStateChangeEvent) Handles WinMP.PlayStateChange
         soundStateChange(play, WinMP, PictureBox10)
     End Sub
 End Class
