@@ -39,12 +39,12 @@ Partial Public Class ClubSync
         For Each i As Integer In CheckedListBox1.CheckedIndices
             locations_selected = locations_selected & i & ";"
         Next
-        If Button7.BackColor = Color.LimeGreen And Button6.BackColor = Color.LimeGreen Then
+        ' LocationSync goes both ways over every location and deletes nothing.
+        If Button7.BackColor = Color.LimeGreen And Button6.BackColor = Color.LimeGreen And CheckedListBox1.CheckedItems.Count = CheckedListBox1.Items.Count And Not CheckBox1.Checked Then
             LocationSync(oid)
-        ElseIf Button7.BackColor = Color.LimeGreen Then
-            button7sync(oid, locations_selected)
-        ElseIf Button6.BackColor = Color.LimeGreen Then
-            button6sync(oid)
+        Else
+            If Button7.BackColor = Color.LimeGreen Then button7sync(oid, locations_selected)
+            If Button6.BackColor = Color.LimeGreen Then button6sync(oid)
         End If
         If Button1.BackColor = Color.LimeGreen Then button1sync(oid, locations_selected)
         If Button5.BackColor = Color.LimeGreen Then sightingssend(oid, locations_selected)
