@@ -2,7 +2,7 @@
 # Starts ValdeRix (modMain.Main runs the mapper, frmMain). Builds it when it isn't built, starts
 # the stand-ins it needs that aren't running (the map tile service of stubs/TileServer, the PDF
 # printer of scripts/start-printer.sh), Xvfb where no DISPLAY is set, and runs ValdeRix.exe with
-# MONO_IOMAP=all and the stand-in host programs of stubs/bin (IExplore.exe) first on PATH.
+# MONO_IOMAP=all and the stand-in host programs of stubs/hosts (IExplore.exe) first on PATH.
 # What it started is stopped when ValdeRix ends.
 set -euo pipefail
 cd "$(dirname "$0")/.."
@@ -32,6 +32,6 @@ if [ -z "${DISPLAY:-}" ]; then
   sleep 1
 fi
 export MONO_IOMAP=all
-export PATH="$root/stubs/bin:$PATH"
+export PATH="$root/stubs/hosts:$PATH"
 cd "$(dirname "$exe")"
 mono ValdeRix.exe "$@"

@@ -158,10 +158,10 @@ Public Class MapperTests
             Menu(2, 0).PerformClick()
         End Using
         Assert.True(held)
-        ' The web site opens in IExplore.exe, the browser stand-in of stubs/bin.
+        ' The web site opens in IExplore.exe, the browser stand-in of stubs/hosts.
         Dim log As String = Path.Combine(Dir, "IExplore.log")
         Environment.SetEnvironmentVariable("IEXPLORE_LOG", log)
-        Environment.SetEnvironmentVariable("PATH", Path.GetFullPath(Path.Combine(Dir, "../../../../stubs/bin")) & ":" & Environment.GetEnvironmentVariable("PATH"))
+        Environment.SetEnvironmentVariable("PATH", Path.GetFullPath(Path.Combine(Dir, "../../../../stubs/hosts")) & ":" & Environment.GetEnvironmentVariable("PATH"))
         File.Delete(log)
         Menu(2, 1).PerformClick()
         For i As Integer = 1 To 50
