@@ -46,6 +46,9 @@ Partial Public Class frmMain
         Me.mnuUndo = New System.Windows.Forms.MenuItem
         Me.mnuTools = New System.Windows.Forms.MenuItem
         Me.mnuCalendar = New System.Windows.Forms.MenuItem
+        Me.mnuClubSync = New System.Windows.Forms.MenuItem
+        Me.mnuHarvestReport = New System.Windows.Forms.MenuItem
+        Me.mnuAnimalAnalyzer = New System.Windows.Forms.MenuItem
         Me.mnuJWLsite = New System.Windows.Forms.MenuItem
         Me.OpenFileDialog1 = New System.Windows.Forms.OpenFileDialog
         Me.Label3 = New System.Windows.Forms.Label
@@ -314,7 +317,7 @@ Partial Public Class frmMain
         'mnuTools
         '
         Me.mnuTools.Index = 2
-        Me.mnuTools.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuCalendar, Me.mnuJWLsite})
+        Me.mnuTools.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuCalendar, Me.mnuClubSync, Me.mnuHarvestReport, Me.mnuAnimalAnalyzer, Me.mnuJWLsite})
         Me.mnuTools.Text = "&Tools"
         '
         'mnuCalendar
@@ -322,9 +325,24 @@ Partial Public Class frmMain
         Me.mnuCalendar.Index = 0
         Me.mnuCalendar.Text = "&Calendar..."
         '
+        'mnuClubSync
+        '
+        Me.mnuClubSync.Index = 1
+        Me.mnuClubSync.Text = "Club &Sync..."
+        '
+        'mnuHarvestReport
+        '
+        Me.mnuHarvestReport.Index = 2
+        Me.mnuHarvestReport.Text = "&Harvest Report..."
+        '
+        'mnuAnimalAnalyzer
+        '
+        Me.mnuAnimalAnalyzer.Index = 3
+        Me.mnuAnimalAnalyzer.Text = "&Analyzer..."
+        '
         'mnuJWLsite
         '
-        Me.mnuJWLsite.Index = 1
+        Me.mnuJWLsite.Index = 4
         Me.mnuJWLsite.Text = "Paint Tools &Web Site"
         '
         'OpenFileDialog1

@@ -175,6 +175,9 @@ Partial Public Class frmMain
     Friend WithEvents mnuUndo As System.Windows.Forms.MenuItem
     Friend WithEvents mnuTools As System.Windows.Forms.MenuItem
     Friend WithEvents mnuCalendar As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuClubSync As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuHarvestReport As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuAnimalAnalyzer As System.Windows.Forms.MenuItem
     Friend WithEvents mnuJWLsite As System.Windows.Forms.MenuItem
     Friend WithEvents picTransPreview As System.Windows.Forms.PictureBox
     Friend WithEvents mnuSave As System.Windows.Forms.MenuItem
