@@ -111,6 +111,28 @@ Public Class PhotoTests
         Return list.ToArray()
     End Function
 
+    ' The mapper's Tools > Photos opens Photo with the mapper's calendar; closing the mapper asks
+    ' whether to save its picture (No).
+    <Fact>
+    Public Sub MapperMenuOpensPhotoWithItsCalendar()
+        Data(pics)
+        Dim frm As New frmMain With {.Cal = New Calender}
+        opened.Add(frm)
+        frm.Show()
+        Dim cal As Object = Nothing
+        Dim root As String = Nothing
+        answer = Sub(d)
+                     cal = CType(d, Photo).Cal
+                     root = CType(d, Photo).TreeView1.Nodes(0).Text
+                     d.Close()
+                 End Sub
+        frm.mnuPhoto.PerformClick()
+        Assert.Same(frm.Cal, cal)
+        Assert.Equal(Path.GetFileName(pics), root)
+        answer = Dialogs.Click("No")
+        frm.Close()
+    End Sub
+
     <Fact>
     Public Sub FirstRunAsksForThePictureFolderCancelClosesAndAChoiceIsKept()
         Data(Nothing)
@@ -351,14 +373,14 @@ Public Class PhotoTests
         Assert.Equal(1, f.WinMP.playState)
     End Sub
 
-    ' The explorer.exe stand-in (stubs/bin) writes the folder it was asked to show to
-    ' explorer.exe.log in the temp folder.
+    ' The explorer.exe stand-in (stubs/hosts) adds the folder it was asked to show to explorer.log
+    ' in the folder it was started from.
     <Fact>
     Public Sub OpenInExplorerShowsTheSelectedFolder()
         Data(pics)
         Dim f As Photo = Open()
         f.TreeView1.SelectedNode = Node(f.TreeView1.Nodes(0), "North")
-        Dim log As String = Path.Combine(Path.GetTempPath(), "explorer.exe.log")
+        Dim log As String = Path.Combine(Environment.CurrentDirectory, "explorer.log")
         File.Delete(log)
         f.OpenInExplorerToolStripMenuItem.PerformClick()
         Dim until As Date = Now.AddSeconds(10)
@@ -366,7 +388,7 @@ Public Class PhotoTests
             Threading.Thread.Sleep(100)
         End While
         Threading.Thread.Sleep(300)
-        Assert.Equal(Path.Combine(pics, "North"), File.ReadAllLines(log)(0))
+        Assert.EndsWith(" " & Path.Combine(pics, "North"), File.ReadAllLines(log)(0))
         File.Delete(log)
     End Sub
 End Class

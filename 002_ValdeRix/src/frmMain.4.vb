@@ -44,6 +44,13 @@ Partial Public Class frmMain
         Me.mnuPrint = New System.Windows.Forms.MenuItem
         Me.mnuEdit = New System.Windows.Forms.MenuItem
         Me.mnuUndo = New System.Windows.Forms.MenuItem
+        Me.mnuTools = New System.Windows.Forms.MenuItem
+        Me.mnuCalendar = New System.Windows.Forms.MenuItem
+        Me.mnuClubSync = New System.Windows.Forms.MenuItem
+        Me.mnuHarvestReport = New System.Windows.Forms.MenuItem
+        Me.mnuAnimalAnalyzer = New System.Windows.Forms.MenuItem
+        Me.mnuJWLsite = New System.Windows.Forms.MenuItem
+        Me.mnuPhoto = New System.Windows.Forms.MenuItem
         Me.OpenFileDialog1 = New System.Windows.Forms.OpenFileDialog
         Me.Label3 = New System.Windows.Forms.Label
         Me.txtThickness = New System.Windows.Forms.TextBox
@@ -243,7 +250,7 @@ Partial Public Class frmMain
         '
         'MainMenu1
         '
-        Me.MainMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuFile, Me.mnuEdit})
+        Me.MainMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuFile, Me.mnuEdit, Me.mnuTools})
         '
         'mnuFile
         '
@@ -308,6 +315,42 @@ Partial Public Class frmMain
         Me.mnuUndo.Shortcut = System.Windows.Forms.Shortcut.CtrlZ
         Me.mnuUndo.Text = "Undo"
         '
+        'mnuTools
+        '
+        Me.mnuTools.Index = 2
+        Me.mnuTools.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuCalendar, Me.mnuClubSync, Me.mnuHarvestReport, Me.mnuAnimalAnalyzer, Me.mnuJWLsite, Me.mnuPhoto})
+        Me.mnuTools.Text = "&Tools"
+        '
+        'mnuCalendar
+        '
+        Me.mnuCalendar.Index = 0
+        Me.mnuCalendar.Text = "&Calendar..."
+        '
+        'mnuClubSync
+        '
+        Me.mnuClubSync.Index = 1
+        Me.mnuClubSync.Text = "Club &Sync..."
+        '
+        'mnuHarvestReport
+        '
+        Me.mnuHarvestReport.Index = 2
+        Me.mnuHarvestReport.Text = "&Harvest Report..."
+        '
+        'mnuAnimalAnalyzer
+        '
+        Me.mnuAnimalAnalyzer.Index = 3
+        Me.mnuAnimalAnalyzer.Text = "&Analyzer..."
+        '
+        'mnuJWLsite
+        '
+        Me.mnuJWLsite.Index = 4
+        Me.mnuJWLsite.Text = "Paint Tools &Web Site"
+        '
+        'mnuPhoto
+        '
+        Me.mnuPhoto.Index = 5
+        Me.mnuPhoto.Text = "&Photos..."
+        '
         'OpenFileDialog1
         '
         '
@@ -315,7 +358,7 @@ Partial Public Class frmMain
         '
         Me.Label3.Location = New System.Drawing.Point(29, 78)
         Me.Label3.Name = "Label3"
-        Me.Label3.Size = New System.Drawing.Size(43, 13)
+        Me.Label3.Size = New System.Drawing.Size(43, 14)
         Me.Label3.TabIndex = 12
         Me.Label3.Text = "Color Z"
         '
@@ -331,7 +374,7 @@ Partial Public Class frmMain
         '
         Me.Label2.Location = New System.Drawing.Point(75, 72)
         Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(56, 13)
+        Me.Label2.Size = New System.Drawing.Size(56, 14)
         Me.Label2.TabIndex = 10
         Me.Label2.Text = "Thickness"
         '
@@ -339,7 +382,7 @@ Partial Public Class frmMain
         '
         Me.Label1.Location = New System.Drawing.Point(189, 72)
         Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(108, 13)
+        Me.Label1.Size = New System.Drawing.Size(108, 14)
         Me.Label1.TabIndex = 9
         Me.Label1.Text = "Transparency 100%"
         '
@@ -496,7 +539,7 @@ Partial Public Class frmMain
         '
         Me.Label4.Location = New System.Drawing.Point(384, 73)
         Me.Label4.Name = "Label4"
-        Me.Label4.Size = New System.Drawing.Size(44, 13)
+        Me.Label4.Size = New System.Drawing.Size(44, 14)
         Me.Label4.TabIndex = 21
         Me.Label4.Text = "Color Z"
         '
@@ -504,7 +547,7 @@ Partial Public Class frmMain
         '
         Me.Label6.Location = New System.Drawing.Point(481, 73)
         Me.Label6.Name = "Label6"
-        Me.Label6.Size = New System.Drawing.Size(108, 13)
+        Me.Label6.Size = New System.Drawing.Size(108, 14)
         Me.Label6.TabIndex = 19
         Me.Label6.Text = "Transparency 100%"
         '
@@ -709,6 +752,7 @@ Partial Public Class frmMain
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.tbTransparency)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.Menu = Me.MainMenu1
         Me.MinimumSize = New System.Drawing.Size(358, 376)
         Me.Name = "frmMain"
         Me.SizeGripStyle = System.Windows.Forms.SizeGripStyle.Show

@@ -173,6 +173,13 @@ Partial Public Class frmMain
     Friend WithEvents ColorDialog1 As System.Windows.Forms.ColorDialog
     Friend WithEvents mnuEdit As System.Windows.Forms.MenuItem
     Friend WithEvents mnuUndo As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuTools As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuCalendar As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuClubSync As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuHarvestReport As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuAnimalAnalyzer As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuJWLsite As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuPhoto As System.Windows.Forms.MenuItem
     Friend WithEvents picTransPreview As System.Windows.Forms.PictureBox
     Friend WithEvents mnuSave As System.Windows.Forms.MenuItem
     Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
