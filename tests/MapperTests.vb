@@ -148,6 +148,24 @@ Public Class MapperTests
 #End Region
 
     <Fact>
+    Public Sub ToolsMenuOpensClubSyncHarvestReportAndAnalyzer()
+        Dim opened As New List(Of String)
+        Dim close As Action(Of Form) = Sub(f)
+                                           opened.Add(f.GetType().Name)
+                                           f.Close()
+                                       End Sub
+        Using New Dialogs(close, close)
+            frm.mnuClubSync.PerformClick()
+            frm.mnuAnimalAnalyzer.PerformClick()
+        End Using
+        Assert.Equal({"ClubSync", "AnimalAnalyzer"}, opened)
+        frm.mnuHarvestReport.PerformClick()
+        Dim report As Form = Application.OpenForms.OfType(Of HarvestReport).Single()
+        Assert.True(report.Visible)
+        report.Close()
+    End Sub
+
+    <Fact>
     Public Sub StartGivesTheMenuWithTheCalendarAndTheWebSite()
         Assert.Equal({"&File", "&Edit", "&Tools"}, frm.Menu.MenuItems.Cast(Of MenuItem).Select(Function(m) m.Text).ToArray())
         Dim held As Boolean = False
@@ -163,7 +181,7 @@ Public Class MapperTests
         Environment.SetEnvironmentVariable("IEXPLORE_LOG", log)
         Environment.SetEnvironmentVariable("PATH", Path.GetFullPath(Path.Combine(Dir, "../../../../stubs/hosts")) & ":" & Environment.GetEnvironmentVariable("PATH"))
         File.Delete(log)
-        Menu(2, 1).PerformClick()
+        frm.mnuJWLsite.PerformClick()
         For i As Integer = 1 To 50
             If File.Exists(log) Then Exit For
             Threading.Thread.Sleep(100)
