@@ -84,10 +84,9 @@ Public Class PhotoTests
         Return f
     End Function
 
-    ' The text of a message box (Mono's keeps it in msgbox_text); Nothing for other dialogs.
+    ' The text of a message box; Nothing for other dialogs.
     Private Shared Function Message(ByVal d As Form) As String
-        If d.GetType().Name <> "MessageBoxForm" Then Return Nothing
-        Return d.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(d)
+        Return If(d.GetType().Name = "MessageBoxForm", Dialogs.Message(d), Nothing)
     End Function
 
     ' Raises a control's event as the control itself would (its protected On... method).
