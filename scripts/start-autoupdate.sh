@@ -12,6 +12,11 @@ if ! (exec 3<>/dev/tcp/127.0.0.1/8731) 2>/dev/null; then
   echo "club stand-in started (pid $!), log /tmp/club-stand-in.log"
   for _ in $(seq 50); do (exec 3<>/dev/tcp/127.0.0.1/8731) 2>/dev/null && break; sleep 0.2; done
 fi
+if ! (exec 3<>/dev/tcp/127.0.0.1/8732) 2>/dev/null; then
+  bash scripts/start-tiles.sh 8732 >/tmp/tile-stand-in.log 2>&1 &
+  echo "tile stand-in started (pid $!), log /tmp/tile-stand-in.log"
+fi
+export PATH="$PWD/stubs/hosts:$PATH"
 if [ -z "${DISPLAY:-}" ]; then
   Xvfb :99 -screen 0 1280x1024x24 >/dev/null 2>&1 &
   echo "Xvfb started on :99 (pid $!)"

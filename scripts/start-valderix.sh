@@ -1,6 +1,7 @@
 #!/usr/bin/env bash
 # Starts ValdeRix (modMain.Main runs the mapper, frmMain). Builds it when it isn't built, starts
-# the stand-ins it needs that aren't running (the map tile service of stubs/TileServer, the PDF
+# the stand-ins it needs that aren't running (the map tile service of stubs/TileServer, the club
+# web service of stubs/ClubServer, the PDF
 # printer of scripts/start-printer.sh), Xvfb where no DISPLAY is set, and runs ValdeRix.exe with
 # MONO_IOMAP=all and the stand-in host programs of stubs/hosts (IExplore.exe) first on PATH.
 # What it started is stopped when ValdeRix ends.
@@ -24,6 +25,9 @@ stop() {
 trap stop EXIT
 if ! (exec 3<>/dev/tcp/127.0.0.1/8732) 2>/dev/null; then
   mono stubs/TileServer/bin/Debug/net48/TileServer.exe 8732 & pids+=($!)
+fi
+if ! (exec 3<>/dev/tcp/127.0.0.1/8731) 2>/dev/null; then
+  bash scripts/start-club.sh 8731 & pids+=($!)
 fi
 cups=$(bash scripts/start-printer.sh)
 if [ -z "${DISPLAY:-}" ]; then
