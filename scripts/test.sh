@@ -25,4 +25,6 @@ export PATH="$PWD/stubs/hosts:$PATH"
 # is the tests' own folder.
 cd tests/bin/Debug/net48
 cp -r ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/. .
-mono xunit.console.exe Tests.dll -parallel none
+mono xunit.console.exe Tests.dll -parallel none | tee xunit.log
+read -r t e f k < <(sed -n 's/.*Total: \([0-9]*\), Errors: \([0-9]*\), Failed: \([0-9]*\), Skipped: \([0-9]*\).*/\1 \2 \3 \4/p' xunit.log)
+echo "$((t - e - f - k)) passed, $((e + f)) failed, $k skipped"
