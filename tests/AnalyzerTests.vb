@@ -1,7 +1,3 @@
-Imports System.Reflection
-Imports System.Windows.Forms
-Imports ValdeRix
-
 Public Class AnalyzerTests
     ' Writes ValdeRix.xml where the program reads it, with harvest records of these (Age, LiveWeight)
     ' pairs; opens the analyzer (it reads them) and clicks Graph with its first choice, LiveWeight

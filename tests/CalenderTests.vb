@@ -1,7 +1,3 @@
-Imports System.Drawing
-Imports System.Windows.Forms
-Imports ValdeRix
-
 Public Class CalenderTests
     Implements IDisposable
 

@@ -1,6 +1,3 @@
-Imports System.Windows.Forms
-Imports ValdeRix
-
 Public Class DataTests
     Private Shared Function MapsWith(ParamArray names() As String) As DataSet1
         Dim data As New DataSet1

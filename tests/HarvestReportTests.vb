@@ -1,6 +1,3 @@
-Imports System.Windows.Forms
-Imports ValdeRix
-
 Public Class HarvestReportTests
     ' Writes ValdeRix.xml where the program reads it, with harvest rows of one location dated as
     ' given; runs the report with the two boxes; gives the rows shown, or Nothing when no report was

@@ -1,8 +1,3 @@
-Imports System.Drawing
-Imports System.Reflection
-Imports System.Windows.Forms
-Imports ValdeRix
-
 ' The mapper (frmMain) as Main starts it, with a Calender as Cal, driven through its menus, its
 ' controls and the dialogs it opens. Each test has a map of one colour with a red square in Maps\
 ' and a Location row in ValdeRix.xml (every save of the program needs one).

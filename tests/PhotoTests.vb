@@ -1,7 +1,3 @@
-Imports System.Reflection
-Imports System.Windows.Forms
-Imports ValdeRix
-
 ' Photo, the picture browser, as the program opens it (a Calender that has read ValdeRix.xml as
 ' Cal), over a picture folder made here: IMG_0007 at the top, North (IMG_0001, IMG_0002), Creek
 ' (empty), South (IMG_0004) with Deep (IMG_0005).
