@@ -13,28 +13,19 @@ Public Class AnalyzerTests
         Next
         Dim file As String = Path.Combine(Application.StartupPath, "ValdeRix.xml")
         data.WriteXml(file)
-        ' MsgBox waits in a dialog of its own: a timer ticking in the dialog's loop reads its text
-        ' (Mono's message box keeps it in msgbox_text) and closes it.
         Dim shown As String = Nothing
-        Dim closer As New Timer With {.Interval = 100}
-        AddHandler closer.Tick, Sub()
-                                    For Each f As Form In Application.OpenForms
-                                        If f.GetType().Name = "MessageBoxForm" Then
-                                            shown = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
-                                            f.Close()
-                                            Exit For
-                                        End If
-                                    Next
-                                End Sub
         Try
             form.Show()
             Assert.Equal("LiveWeight", form.Controls("ComboBox1").Text)
             Assert.Equal("Age", form.Controls("ComboBox2").Text)
-            closer.Start()
-            CType(form.Controls("Button1"), Button).PerformClick()
+            Using New Dialogs(Sub(f)
+                                  shown = Dialogs.Message(f)
+                                  f.Close()
+                              End Sub)
+                CType(form.Controls("Button1"), Button).PerformClick()
+            End Using
             Return shown
         Finally
-            closer.Dispose()
             IO.File.Delete(file)
         End Try
     End Function

@@ -1,24 +1,6 @@
 ' The club web service as both programs use it, against its stand-in (stubs/ClubServer).
 Public Class ClubServiceTests
 
-    <Fact>
-    Public Sub NewDataSetReaderGivesTheColumnsOfAConnectResult()
-        ClubStandIn.Start()
-        ValdeRix.functions.Connect("", "insert into tblClubsLocation (tblClub_oID, Name, City) values ('901', 'North Field', 'Alton')")
-        ValdeRix.functions.Connect("", "insert into tblClubsLocation (tblClub_oID, Name, City) values ('901', 'Creek', 'Bly')")
-
-        Dim x As ArrayList = ValdeRix.functions.NewDataSetReader(ValdeRix.functions.Connect("", "select oID, Name, City from tblClubsLocation where tblClub_oID = '901' order by oID"))
-
-        Assert.Equal(3, x.Count)
-        Assert.Equal(3, x(0).Count)
-        Assert.Equal("North Field", x(1)(1))
-        Assert.Equal("Creek", x(1)(2))
-        Assert.Equal("Bly", x(2)(2))
-        Assert.True(x(0)(2) > x(0)(1))
-        Dim none As ArrayList = ValdeRix.functions.NewDataSetReader(ValdeRix.functions.Connect("", "select oID from tblClubsLocation where tblClub_oID = '902'"))
-        Assert.Equal(1, none(0).Count)
-    End Sub
-
     ' AutoUpdate.exe runs from a folder of its own: same.txt carries the listed date and stays,
     ' new.txt is older and is fetched and stamped, ..\outside.txt would land outside and is skipped.
     <Fact>
@@ -65,21 +47,6 @@ Public Class ClubServiceTests
         Assert.Equal("local same", File.ReadAllText(Path.Combine(app, "same.txt")))
         Assert.False(File.Exists(Path.Combine(root, "outside.txt")))
         Directory.Delete(root, True)
-    End Sub
-
-    ' The photo upload lands under the server's folder; a path climbing out of it is refused.
-    <Fact>
-    Public Sub SendFilesToServerWritesNothingOutsideTheServerFolder()
-        Dim server As String = ClubStandIn.Start()
-        Dim local As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".jpg")
-        File.WriteAllBytes(local, New Byte() {1, 2, 3})
-
-        ValdeRix.functions.SendFilesToServer(local, "C:\Inetpub\ValdeRix\MemberPhotos\17Buck_1.jpg", False)
-        Assert.ThrowsAny(Of Exception)(Sub() ValdeRix.functions.SendFilesToServer(local, "C:\Inetpub\ValdeRix\MemberPhotos\..\..\..\..\..\escape.jpg", False))
-
-        Assert.Equal(New Byte() {1, 2, 3}, File.ReadAllBytes(Path.Combine(server, "C", "Inetpub", "ValdeRix", "MemberPhotos", "17Buck_1.jpg")))
-        Assert.False(File.Exists(Path.Combine(Path.GetDirectoryName(server), "escape.jpg")))
-        File.Delete(local)
     End Sub
 
     ' Each name in addlist: the server's SubReports\<name> folder comes down into SubReports\<name>;

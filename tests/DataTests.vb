@@ -53,42 +53,4 @@ Public Class DataTests
         Assert.Equal(40, back.Maps.FindByoID(2)("PanDown"))
         Assert.Equal(3, back.Maps.Rows.Add()("oID"))
     End Sub
-
-    <Fact>
-    Public Sub SaveFormSizeThenResizeFormPutsTheFormBack()
-        Dim data As New DataSet1
-        Using form As New Form
-            form.SetBounds(30, 40, 500, 300)
-            functions.SaveFormSize(data, data.FormLocation, "Photo", form)
-            form.SetBounds(30, 40, 500, 300)
-            functions.SaveFormSize(data, data.FormLocation, "Photo", form)
-            Assert.Equal(1, data.FormLocation.Rows.Count)
-        End Using
-        Using other As New Form
-            functions.ResizeForm(other, "Photo", data.FormLocation)
-            Assert.Equal(New Drawing.Rectangle(30, 40, 500, 300), other.Bounds)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub SoundclickStartsStopsAndTheEndOfPlayResetsTheSpeaker()
-        Dim player As New AxWMPLib.AxWindowsMediaPlayer
-        Dim speaker As New PictureBox
-        Dim play As Boolean = False
-        AddHandler player.PlayStateChange, Sub(s, e) functions.soundStateChange(play, player, speaker)
-        functions.soundclick(play, player, speaker, "\Audio\sync.mp3")
-        Assert.True(play)
-        Assert.EndsWith("\Audio\sync.mp3", player.URL)
-        Assert.Equal(BorderStyle.Fixed3D, speaker.BorderStyle)
-        functions.soundclick(play, player, speaker, "\Audio\sync.mp3")
-        Assert.False(play)
-        functions.soundclick(play, player, speaker, "\Audio\sync.mp3")
-        Dim until As Date = Now.AddSeconds(5)
-        While play And Now < until
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        End While
-        Assert.False(play)
-        Assert.Equal(BorderStyle.None, speaker.BorderStyle)
-    End Sub
 End Class

@@ -14,18 +14,7 @@ Public Class HarvestReportTests
         Next
         Dim file As String = Path.Combine(Application.StartupPath, "ValdeRix.xml")
         data.WriteXml(file)
-        ' The message box is modal: a timer reads its text and closes it.
         Dim shown As String = Nothing
-        Dim timer As New Timer With {.Interval = 100}
-        AddHandler timer.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms
-                                       If f.GetType().Name = "MessageBoxForm" Then
-                                           shown = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
-                                           f.Close()
-                                           Exit For
-                                       End If
-                                   Next
-                               End Sub
         Try
             Using form As New HarvestReport
                 form.Show()
@@ -33,13 +22,16 @@ Public Class HarvestReportTests
                 Assert.Equal("All", form.Controls("TextBox57").Text)
                 form.Controls("TextBox58").Text = dateFrom
                 form.Controls("TextBox57").Text = dateTo
-                timer.Start()
-                CType(form.Controls("Button1"), Button).PerformClick()
+                Using New Dialogs(Sub(f)
+                                      shown = Dialogs.Message(f)
+                                      f.Close()
+                                  End Sub)
+                    CType(form.Controls("Button1"), Button).PerformClick()
+                End Using
                 message = shown
                 Return CType(form.Controls("DataGridView1"), DataGridView).DataSource
             End Using
         Finally
-            timer.Dispose()
             IO.File.Delete(file)
         End Try
     End Function

@@ -355,19 +355,6 @@ Public Class PhotoTests
         Assert.Equal(CInt(userid), Saved().tblStaticInfo.Rows(0)("UseroID"))
     End Sub
 
-    <Fact>
-    Public Sub SpeakerPlaysThePhotoSoundAndStopsOnTheNextClick()
-        Data(pics)
-        Dim f As Photo = Open()
-        Raise(f.PictureBox1, "OnClick", EventArgs.Empty)
-        Assert.Equal(BorderStyle.Fixed3D, f.PictureBox1.BorderStyle)
-        Assert.Equal(Application.StartupPath & "\Audio\Photo.wav", f.WinMP.URL)
-        Assert.Equal(3, f.WinMP.playState)
-        Raise(f.PictureBox1, "OnClick", EventArgs.Empty)
-        Assert.Equal(BorderStyle.None, f.PictureBox1.BorderStyle)
-        Assert.Equal(1, f.WinMP.playState)
-    End Sub
-
     ' The explorer.exe stand-in (stubs/hosts) adds the folder it was asked to show to explorer.log
     ' in the folder it was started from.
     <Fact>

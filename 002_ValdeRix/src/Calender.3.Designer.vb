@@ -14,7 +14,7 @@ Inherits System.Windows.Forms.UserControl
     Friend WithEvents DataSet1 As ValdeRix.DataSet1
 
 #Region "Sunrise/Sunset Conversion"
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim n As Integer = 1
         Dim Defaultday As Date
         Dim isSelected As Boolean = False

@@ -87,7 +87,7 @@ Partial Public Class Calender
         If ixbeza_on Then MsgBox("Done Fixing data. You have " & i & " days in your database.")
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim i, ii As Integer
         Dim ss As String
         i = 1

@@ -60,7 +60,7 @@ Public Class Form1
             MsgBox("No update necessary")
         End If
 
-        Process.Start(IO.Path.Combine(Application.StartupPath, "ValdeRix.exe"))
+        Process.Start(Replace(Application.StartupPath + "\" + "ValdeRix.exe", "\", "/"))
         Me.Close()
     End Sub
 
