@@ -16,7 +16,7 @@ if [ -z "${DISPLAY:-}" ]; then
   Xvfb :$d -screen 0 1280x1024x24 >/dev/null 2>&1 &
   xvfb=$!
   export DISPLAY=:$d
-  sleep 1
+  for i in $(seq 50); do [ -e /tmp/.X11-unix/X$d ] && break; sleep 0.2; done
 fi
 # The stand-in programs the code starts (stubs/hosts: explorer.exe, jdo.exe, IExplore.exe) come
 # first on PATH, as in start-valderix.sh.

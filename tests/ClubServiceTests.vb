@@ -1,17 +1,20 @@
 ' The club web service as both programs use it, against its stand-in (stubs/ClubServer).
 Public Class ClubServiceTests
 
-    ' AutoUpdate.exe runs from a folder of its own: same.txt carries the listed date and stays,
-    ' new.txt is older and is fetched and stamped, ..\outside.txt would land outside and is skipped.
+    ' AutoUpdate.exe runs from a folder of its own: same.txt and midnight.txt (stamped 00:00:00) carry
+    ' the listed date and stay, new.txt is older and is fetched and stamped, ..\outside.txt would land
+    ' outside and is skipped.
     <Fact>
     Public Sub AutoUpdateFetchesAndStampsOnlyTheChangedFiles()
         Dim server As String = ClubStandIn.Start()
         Directory.CreateDirectory(Path.Combine(server, "D", "ValdeRix"))
         File.WriteAllText(Path.Combine(server, "D", "ValdeRix", "same.txt"), "server same")
         File.WriteAllText(Path.Combine(server, "D", "ValdeRix", "new.txt"), "server new")
+        File.WriteAllText(Path.Combine(server, "D", "ValdeRix", "midnight.txt"), "server midnight")
         File.WriteAllText(Path.Combine(server, "D", "outside.txt"), "server outside")
         ValdeRix.functions.Connect("", "insert into tblFileUpdate (FileName, CreationDate) values ('same.txt', '2024-03-05 14:30:00')")
         ValdeRix.functions.Connect("", "insert into tblFileUpdate (FileName, CreationDate) values ('..\outside.txt', '2024-03-05 14:30:00')")
+        ValdeRix.functions.Connect("", "insert into tblFileUpdate (FileName, CreationDate) values ('midnight.txt', '2025-03-02 00:00:00')")
         ValdeRix.functions.Connect("", "insert into tblFileUpdate (FileName, CreationDate) values ('new.txt', '2024-03-06 09:15:00')")
 
         Dim root As String = Path.Combine(Path.GetTempPath(), "au-" & Guid.NewGuid().ToString("N"))
@@ -23,6 +26,8 @@ Public Class ClubServiceTests
             "<applicationSettings><AutoUpdate.My.MySettings><setting name=""AutoUpdate_WSValdeRix_WSValdeRix"" serializeAs=""String""><value>" & ClubStandIn.Url & "</value></setting></AutoUpdate.My.MySettings></applicationSettings></configuration>")
         File.WriteAllText(Path.Combine(app, "same.txt"), "local same")
         File.SetLastWriteTime(Path.Combine(app, "same.txt"), New Date(2024, 3, 5, 14, 30, 0))
+        File.WriteAllText(Path.Combine(app, "midnight.txt"), "local midnight")
+        File.SetLastWriteTime(Path.Combine(app, "midnight.txt"), New Date(2025, 3, 2))
         File.WriteAllText(Path.Combine(app, "new.txt"), "local old")
         File.SetLastWriteTime(Path.Combine(app, "new.txt"), New Date(2020, 1, 1, 8, 0, 0))
 
@@ -45,6 +50,7 @@ Public Class ClubServiceTests
         Assert.Equal("server new", File.ReadAllText(Path.Combine(app, "new.txt")))
         Assert.Equal(New Date(2024, 3, 6, 9, 15, 0), File.GetLastWriteTime(Path.Combine(app, "new.txt")))
         Assert.Equal("local same", File.ReadAllText(Path.Combine(app, "same.txt")))
+        Assert.Equal("local midnight", File.ReadAllText(Path.Combine(app, "midnight.txt")))
         Assert.False(File.Exists(Path.Combine(root, "outside.txt")))
         Directory.Delete(root, True)
     End Sub

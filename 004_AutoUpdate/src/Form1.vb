@@ -34,7 +34,7 @@ Public Class Form1
 
             Dim lastWriteDate As String = ""
             Try
-                lastWriteDate = System.IO.File.GetLastWriteTime(targetPath)
+                lastWriteDate = System.IO.File.GetLastWriteTime(targetPath).ToString
             Catch
             End Try
             Try
