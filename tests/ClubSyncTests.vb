@@ -10,6 +10,7 @@ Public Class ClubSyncTests
     Public Sub Dispose() Implements IDisposable.Dispose
         File.Delete(Xml)
         File.Delete(CalFile)
+        File.Delete(Path.Combine(Application.StartupPath, "Calender.xml"))
     End Sub
 
     ' Runs SQL at the club; the rows of a select.
@@ -201,6 +202,38 @@ Public Class ClubSyncTests
         End Using
         Assert.Equal(0, Club("select oID from tblClubsLocation where tblClub_oID = 38").Rows.Count)
         Assert.Equal(0, Saved().Location.FindByoID(1)("SyncoID"))
+    End Sub
+
+    ' A location made in LocationSetup (with the calendar, as the first start makes it), then two
+    ' Syncs in a row with every toggle on, signing in each time: the second compares the location's
+    ' LastAccessed with the one the first sent.
+    <Fact>
+    Public Sub LocationFromLocationSetupSyncsTwiceInARow()
+        Club("insert into tblUsers (UserN, Password, tblClub_oID) values ('hunter', 'deer123', 40)")
+        Dim cal As New Calender
+        cal.Reload_database()
+        Using New Dialogs(Sub(f)
+                              CType(f, LocationSetup).txtName.Text = "Home Farm"
+                              Dialogs.Click("Save")(f)
+                          End Sub)
+            Dim setup As New LocationSetup With {.cal = cal}
+            setup.ShowDialog()
+        End Using
+        Dim signIn As Action(Of Form) = Sub(f)
+                                            CType(f, Login).txtUserName.Text = "hunter"
+                                            CType(f, Login).txtPassword.Text = "deer123"
+                                            Dialogs.Click("OK")(f)
+                                        End Sub
+        For pass As Integer = 1 To 2
+            Using answers As New Dialogs(signIn), form As New ClubSync
+                form.Show()
+                Sync(form, {0}, "Button7", "Button6", "Button1", "Button5", "Button2", "Button4", "Button8")
+            End Using
+        Next
+        Dim rows As DataTable = Club("select oID, LastAccessed from tblClubsLocation where tblClub_oID = 40")
+        Assert.Equal(1, rows.Rows.Count)
+        Assert.Equal(CInt(rows.Rows(0)(0)), Saved().Location.Rows(0)("SyncoID"))
+        Assert.Equal(Saved().Location.Rows(0)("LastAccessed"), rows.Rows(0)(1))
     End Sub
 
     ' The speaker plays the sync audio, sunken while it plays; the stand-in player ends after 1 s.

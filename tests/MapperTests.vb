@@ -427,6 +427,36 @@ Public Class MapperTests
         frm = Started()
         Assert.Equal(New Size(900, 600), frm.Size)
     End Sub
+
+    ' With no ValdeRix.xml, Main asks for the first location before it runs the mapper; the
+    ' location is kept, and so is the mapper's window size from then on.
+    <Fact>
+    Public Sub FirstStartAsksForTheLocationAndTheMapperThenKeepsItsWindowSize()
+        Using New Dialogs(Dialogs.Click("No"))
+            frm.Close()
+        End Using
+        File.Delete(Xml)
+        Using closer As New Timer With {.Interval = 100}, answers As New Dialogs(Sub(f)
+                                                                                   CType(f, LocationSetup).txtName.Text = "Home Farm"
+                                                                                   Dialogs.Click("Save")(f)
+                                                                               End Sub, Dialogs.Click("No"))
+            AddHandler closer.Tick, Sub()
+                                        frm = Application.OpenForms.OfType(Of frmMain).FirstOrDefault()
+                                        If frm IsNot Nothing AndAlso frm.Visible Then
+                                            closer.Stop()
+                                            frm.Size = New Size(900, 600)
+                                            frm.Close()
+                                        End If
+                                    End Sub
+            closer.Start()
+            modMain.Main()
+        End Using
+        Dim saved As New DataSet1
+        saved.ReadXml(Xml)
+        Assert.Equal("Home Farm", saved.Location.Rows(0)("Name"))
+        frm = Started()
+        Assert.Equal(New Size(900, 600), frm.Size)
+    End Sub
 End Class
 
 ''' <summary>

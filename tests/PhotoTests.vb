@@ -171,6 +171,14 @@ Public Class PhotoTests
         ' The preview pane gets the picture's path.
         item.Selected = True
         Assert.Equal(Path.Combine(pics, "North") & "\" & item.Text, f.PicandFaxViewer1.FileName.Text)
+        ' A picture of the same name in another folder shows its own thumbnail.
+        Using b As New Drawing.Bitmap(640, 480)
+            Drawing.Graphics.FromImage(b).Clear(Drawing.Color.Yellow)
+            b.Save(Path.Combine(pics, "Creek", item.Text), Drawing.Imaging.ImageFormat.Jpeg)
+        End Using
+        f.TreeView1.SelectedNode = Node(root, "Creek")
+        Dim thumb As Drawing.Bitmap = f.SmallImageList.Images(f.ListView1.Items(0).ImageKey)
+        Assert.True(thumb.GetPixel(thumb.Width \ 2, thumb.Height \ 2).R > 200)
     End Sub
 
     ' Tile is kept as List with 100-pixel pictures (View 3, size 100).

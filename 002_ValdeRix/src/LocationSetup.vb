@@ -30,6 +30,7 @@ Public Class LocationSetup
         Next
         row("Longitude") = Val(txtLongitude.Text)
         row("Latitude") = Val(txtLatitude.Text)
+        row("LastAccessed") = CStr(Now)
         If row.RowState = DataRowState.Detached Then
             cal.DataSet1.Location.Rows.Add(row)
             cal.ComboBox1.SelectedValue = row("oID")

@@ -74,16 +74,15 @@ Public Class Photo
                 Me.ListView1.SmallImageList = Me.SmallImageList
                 Me.ListView1.LargeImageList = Me.SmallImageList
                 Dim file() As String = Split(Replace(Files(X), "/", "\"), "\")
-                ' Thumbnail keys are the list position plus the file name, e.g. "3IMG_0042.JPG".
-                ' Only the view menu handlers clear the image list, so a key already present is
-                ' reused instead of loading the file again, even after a folder change.
-                If SmallImageList.Images.Item(X & file(file.Length - 1)) Is Nothing Then
-                    k.Load(Files(X)) : SmallImageList.Images.Add(X & file(file.Length - 1), k.Image)
+                ' Thumbnail keys are the file's full path. Only the view menu handlers clear the
+                ' image list, so a key already present is reused instead of loading the file again.
+                If SmallImageList.Images.Item(Files(X)) Is Nothing Then
+                    k.Load(Files(X)) : SmallImageList.Images.Add(Files(X), k.Image)
                 End If
                 ' Index X is the item just added only because Load_Folder cleared the list first.
                 ' Name holds the full path used by rename, delete, copy and drag; Text is the file
                 ' name.
-                Me.ListView1.Items.Add(file(file.Length - 1), X & file(file.Length - 1))
+                Me.ListView1.Items.Add(file(file.Length - 1), Files(X))
                 Me.ListView1.Items(X).Name = Files(X)
             Next
             ProgressBar1.Visible = False
