@@ -44,6 +44,11 @@ Public Class AnalyzerTests
             Assert.Equal({"4", "1.5", "220", "100"}, Ranges(form))
             Assert.Equal(New Drawing.Point(0, 200), dots(0).Location)
             Assert.Equal(New Drawing.Point(350, 0), dots(1).Location)
+            ' A second Graph draws new dots and lets go of the old ones.
+            Dim first As Control = dots(0)
+            CType(form.Controls("Button1"), Button).PerformClick()
+            Assert.Equal(3, dots.Count)
+            Assert.True(first.IsDisposed)
         End Using
     End Sub
 

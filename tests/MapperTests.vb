@@ -270,6 +270,7 @@ Public Class MapperTests
         RightClick(300, 100, 2)
         RightClick(500, 200, 6)
         RightClick(600, 200, 6)
+        RightClick(400, 100, 1)
         Raise(Marker("TenPIC0"), "OnKeyDown", New KeyEventArgs(Keys.Delete))
         Label(200, 50, "Creek")
         ' The label in the font panel: double-click, a new text, bold.
@@ -294,6 +295,12 @@ Public Class MapperTests
         Assert.Equal("Creek Bottom", Marker("lab0").Text)
         Assert.True(Marker("lab0").Font.Bold)
         Assert.Equal(New Point(200, 50), Marker("lab0").Location)
+        ' Closing it again sets the form's Buck count back with the lists.
+        Assert.Equal(1, frm.I)
+        Using New Dialogs(Dialogs.Click("No"))
+            Menu(0, 2).PerformClick()
+        End Using
+        Assert.Equal(0, frm.I)
     End Sub
 
     <Fact>
@@ -304,6 +311,9 @@ Public Class MapperTests
         Scroll(Find("vsbPanDown"), 20)
         Near(Color.Red, Shown(50, 30))
         Assert.Equal(New Point(192, 72), Marker("ThrPIC0").Location)
+        ' A client area of no height (a minimized window) leaves the map shown as it was.
+        modViewport.Layout(86, 34, 800, 0)
+        Near(Color.Red, Shown(50, 30))
     End Sub
 
     <Fact>

@@ -326,6 +326,7 @@ Public Class Getmap
                 pic = New Bitmap(width + 200, Height + 100, fmt)
             End If
             Dim gr As Graphics = Graphics.FromImage(pic)
+            If Not PictureBox1.Image Is Nothing Then PictureBox1.Image.Dispose()
             PictureBox1.Image = pic
             Dim xmin As Integer = ab.NorthWest.TileMeta.Id.X
             ' Despite the name, this is the largest Y in the area. The inner loop climbs from the
@@ -375,21 +376,23 @@ Public Class Getmap
                     img.Dispose()
                 Next
             Next
+            gr.Dispose()
 
             ProgressBar1.Visible = False
             If Not Save = "" Then
                 If Microsoft.VisualBasic.Right(Save, 4).ToLower = ".jpg" Then
-                    pic.Save(Replace(Save, "\", "/"))
+                    pic.Save(Replace(Save, "\", "/"), ImageFormat.Jpeg)
                 Else
-                    pic.Save(Replace(Save, "\", "/") & ".jpg")
+                    pic.Save(Replace(Save, "\", "/") & ".jpg", ImageFormat.Jpeg)
                 End If
             End If
 
             PictureBox1.Image = pic
             Buttons(True)
-        Catch
+        Catch ex As Exception
             Buttons(False)
-            MsgBox("Scale Not avalible", MsgBoxStyle.Information, "No Scale")
+            ProgressBar1.Visible = False
+            MsgBox("Scale Not avalible" & vbCrLf & ex.Message, MsgBoxStyle.Information, "No Scale")
         End Try
         Label6.Visible = False
     End Sub

@@ -14,7 +14,8 @@ Public Class Graph
 
     ' draws graphs using the array from the main form
     Public Sub drawgraph(ByVal values As ArrayList)
-        ' clear what's there already
+        ' clear what's there already; the dots of the last drawing are disposed
+        While Me.Controls.Count > 0 : Me.Controls(0).Dispose() : End While
         Me.Controls.Clear()
         ' With no data, nothing is drawn and the labels keep their text.
         If values.Count <> 0 Then

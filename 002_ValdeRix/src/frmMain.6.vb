@@ -162,10 +162,11 @@ Partial Public Class frmMain
         Dim i As Integer
         For i = 0 To blah.Count - 1
             Me.picWorkspace.Controls.Remove(blah(i))
+            blah(i).Dispose()
         Next i
         blah.Clear()
         L = 0
-        delete_pics(pict, I)
+        delete_pics(pict, Me.I)
         delete_pics(Pict2, D)
         delete_pics(Pict3, F)
         delete_pics(pict4, K)
@@ -188,6 +189,7 @@ Partial Public Class frmMain
         Dim i As Integer
         For i = 0 To arry.Count - 1
             Me.picWorkspace.Controls.Remove(arry(i))
+            arry(i).Dispose()
             arry.Remove(i)
         Next i
         arry.Clear()

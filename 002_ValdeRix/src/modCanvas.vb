@@ -156,11 +156,11 @@ DoOpen_Load:
             LoaderBMP = New Bitmap(Replace(OFD.FileName, "\", "/"))
         End If
         ' Graphics.FromImage throws on indexed pixel formats, so 8-bit images are redrawn onto a
-        ' 24bpp canvas that can be drawn on.
+        ' 24bpp canvas that can be drawn on, pixel for pixel whatever resolution they store.
         If LoaderBMP.PixelFormat = Imaging.PixelFormat.Format8bppIndexed Then
             CanvasBMP = New Bitmap(LoaderBMP.Width, LoaderBMP.Height, Imaging.PixelFormat.Format24bppRgb)
             CanvasGO = Graphics.FromImage(CanvasBMP)
-            CanvasGO.DrawImage(LoaderBMP, 0, 0)
+            CanvasGO.DrawImage(LoaderBMP, 0, 0, LoaderBMP.Width, LoaderBMP.Height)
         Else
             ' Copying lets the loader bitmap be disposed below, which releases the lock it holds
             ' on the opened file.

@@ -56,9 +56,9 @@ Module modDraw
     Public Sub StartDrawing(ByVal X As Integer, ByVal Y As Integer)
         StartPoint.X = X
         StartPoint.Y = Y
-        ' Zero in both means no segment has been drawn yet in this stroke, so the first segment
-        ' starts from the mouse-down point.
-        lastx = 0
+        ' Integer.MinValue, which no mouse position gives, means no segment has been drawn yet
+        ' in this stroke, so the first segment starts from the mouse-down point.
+        lastx = Integer.MinValue
         lasty = 0
         ' The pen is built once per stroke. A color, transparency or thickness change made
         ' mid-stroke applies from the next mouse-down.
@@ -72,7 +72,7 @@ Module modDraw
 
     Public Sub Draw(ByVal X As Integer, ByVal Y As Integer)
         If DrawFlag = True Then
-            If lastx = 0 And lasty = 0 Then
+            If lastx = Integer.MinValue Then
                 lastx = StartPoint.X
                 lasty = StartPoint.Y
             End If

@@ -79,7 +79,8 @@ Module modViewport
                 RightPan.Enabled = CBool(0)
             End If
 
-            'Updates backbuffer
+            'Updates backbuffer; an empty workspace keeps the buffer it has
+            If DestREC.Width < 1 Or DestREC.Height < 1 Then Exit Sub
             If Not BufferBMP Is Nothing Then BufferGO.Dispose() : BufferGO = Nothing : BufferBMP.Dispose() : BufferBMP = Nothing
             ' The buffer matches DestREC, which is the smaller of canvas and workspace on each
             ' axis. DestREC's X and Y are never assigned, so drawing lands at the buffer's
@@ -106,7 +107,9 @@ Module modViewport
     Public Sub PanFast()
 
         'Performs direct to screen panning
-        DirectCast(Workspace.CreateGraphics(), Graphics).DrawImage(CanvasBMP, DestREC, RightPan.Value, DownPan.Value, DestREC.Width, DestREC.Height, GraphicsUnit.Pixel)
+        Using WorkspaceGO As Graphics = Workspace.CreateGraphics()
+            WorkspaceGO.DrawImage(CanvasBMP, DestREC, RightPan.Value, DownPan.Value, DestREC.Width, DestREC.Height, GraphicsUnit.Pixel)
+        End Using
 
     End Sub
 
