@@ -83,21 +83,28 @@ Public Class ClubSyncTests
         Assert.Equal({"Mine/0", "Pond/" & pond}, names.ToArray())
     End Sub
 
+    ' A new record goes up; a linked one newer here overwrites the club's copy. Quotes arrive intact.
     <Fact>
     Public Sub SendsHarvestRecords()
         Dim oak As Integer = ClubLocation(33, "Oak")
+        Club("insert into tblClubstblHarvestData (tlbClub_oID, tblClubsLocation_oID, Type, Weapon, LastAccessed) values (33, " & oak & ", 'Doe', 'Bow', '2024-01-01 00:00:00')")
+        Dim linked As Integer = Club("select max(oID) from tblClubstblHarvestData").Rows(0)(0)
         Dim data As New DataSet1
         data.Location.Rows.Add(Nothing, "Oak", "Alton", "TX", "75001", "Lamar", "2024-01-01 00:00:00", oak)
         Dim h As DataRow = data.tblHarvestData.NewRow
-        h("Location_oID") = 1 : h("Type") = "Buck" : h("Score") = "120" : h("LastAccessed") = "2024-11-05 10:00:00"
+        h("Location_oID") = 1 : h("Type") = "Buck" : h("Weapon") = "Dad's .270" : h("Score") = "120" : h("LastAccessed") = "2024-11-05 10:00:00"
+        data.tblHarvestData.Rows.Add(h)
+        h = data.tblHarvestData.NewRow
+        h("Location_oID") = 1 : h("Type") = "Doe" : h("Weapon") = "Grandpa's bow" : h("SyncoID") = linked : h("LastAccessed") = "2024-11-06 10:00:00"
         data.tblHarvestData.Rows.Add(h)
         Using form As ClubSync = Opened(data, 33)
             Sync(form, {0}, "Button7", "Button1")
         End Using
-        Dim rows As DataTable = Club("select oID, tblClubsLocation_oID, Type, Score from tblClubstblHarvestData where tlbClub_oID = 33")
-        Assert.Equal(1, rows.Rows.Count)
-        Assert.Equal({oak.ToString, "Buck", "120"}, {rows.Rows(0)(1).ToString, rows.Rows(0)(2), rows.Rows(0)(3)})
-        Assert.Equal(CInt(rows.Rows(0)(0)), Saved().tblHarvestData.FindByoID(1)("SyncoID"))
+        Dim rows As DataTable = Club("select oID, tblClubsLocation_oID, Type, Score, Weapon from tblClubstblHarvestData where tlbClub_oID = 33 order by oID")
+        Assert.Equal(2, rows.Rows.Count)
+        Assert.Equal("Grandpa's bow", rows.Rows(0)(4))
+        Assert.Equal({oak.ToString, "Buck", "120", "Dad's .270"}, {rows.Rows(1)(1).ToString, rows.Rows(1)(2), rows.Rows(1)(3), rows.Rows(1)(4)})
+        Assert.Equal(CInt(rows.Rows(1)(0)), Saved().tblHarvestData.FindByoID(1)("SyncoID"))
     End Sub
 
     ' A new club record comes down; a linked one is overwritten when the club's copy is newer.
