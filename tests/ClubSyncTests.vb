@@ -168,6 +168,20 @@ Public Class ClubSyncTests
         back.ReadXml(CalFile)
         Dim texts = From r As DataRow In back.tbldata.Select("", "Date") Select CStr(r("Text"))
         Assert.Equal({"scouted the ridge", "<HC>Opening day</HC>" & vbCrLf & "my notes", "<HC>Club meeting</HC>" & vbCrLf}, texts.ToArray())
+        ' While another program keeps the file from being read, the sync says so and leaves the file.
+        Dim shown As String = Nothing
+        Using lock As New FileStream(CalFile, FileMode.Open, FileAccess.Read, FileShare.Write), form As ClubSync = Opened(data, 36)
+            Using New Dialogs(Sub(f)
+                                  shown = Dialogs.Message(f)
+                                  f.Close()
+                              End Sub)
+                Sync(form, {}, "Button8")
+            End Using
+        End Using
+        back.Clear()
+        back.ReadXml(CalFile)
+        Assert.Equal(3, back.tbldata.Rows.Count)
+        Assert.NotNull(shown)
     End Sub
 
     <Fact>

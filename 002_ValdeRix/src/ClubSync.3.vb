@@ -340,12 +340,15 @@ Partial Public Class ClubSync
     ''' </summary>
     Sub calendarsync(ByVal oid As String)
 
-        ' If the file cannot be read, the sync continues with an empty calendar because CalData
-        ' was already cleared.
+        ' A missing file starts an empty calendar; one that cannot be read stops the calendar sync,
+        ' so the file is not overwritten without the user's notes.
         Try
             CalData.Clear()
             CalData.ReadXml(ValdeRixData.tblCalFile.FindByoID(1)(1))
-        Catch
+        Catch ex As IO.FileNotFoundException
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+            Exit Sub
         End Try
 
         Dim remote_calender_data As New ArrayList
