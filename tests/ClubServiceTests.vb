@@ -3,7 +3,7 @@ Public Class ClubServiceTests
 
     ' AutoUpdate.exe runs from a folder of its own: same.txt and midnight.txt (stamped 00:00:00) carry
     ' the listed date and stay, new.txt is older and is fetched and stamped, ..\outside.txt would land
-    ' outside and is skipped.
+    ' outside and is skipped, gone.txt is not at the club and the closing message says it failed.
     <Fact>
     Public Sub AutoUpdateFetchesAndStampsOnlyTheChangedFiles()
         Dim server As String = ClubStandIn.Start()
@@ -15,6 +15,7 @@ Public Class ClubServiceTests
         ValdeRix.functions.Connect("", "insert into tblFileUpdate (FileName, CreationDate) values ('same.txt', '2024-03-05 14:30:00')")
         ValdeRix.functions.Connect("", "insert into tblFileUpdate (FileName, CreationDate) values ('..\outside.txt', '2024-03-05 14:30:00')")
         ValdeRix.functions.Connect("", "insert into tblFileUpdate (FileName, CreationDate) values ('midnight.txt', '2025-03-02 00:00:00')")
+        ValdeRix.functions.Connect("", "insert into tblFileUpdate (FileName, CreationDate) values ('gone.txt', '2024-03-06 09:15:00')")
         ValdeRix.functions.Connect("", "insert into tblFileUpdate (FileName, CreationDate) values ('new.txt', '2024-03-06 09:15:00')")
 
         Dim root As String = Path.Combine(Path.GetTempPath(), "au-" & Guid.NewGuid().ToString("N"))
@@ -42,6 +43,11 @@ Public Class ClubServiceTests
             While File.GetLastWriteTime(Path.Combine(app, "new.txt")) <> New Date(2024, 3, 6, 9, 15, 0) AndAlso Now < until
                 System.Threading.Thread.Sleep(200)
             End While
+            until = Now.AddSeconds(10)
+            While Not XWindows.Titles().Contains("Update failed") AndAlso Now < until
+                System.Threading.Thread.Sleep(200)
+            End While
+            Assert.Contains("Update failed", XWindows.Titles())
         Finally
             p.Kill()
             p.WaitForExit()
@@ -75,6 +81,26 @@ Public Class ClubServiceTests
         Directory.Delete(Path.Combine(System.Windows.Forms.Application.StartupPath, "SubReports"), True)
     End Sub
 End Class
+
+' The titles of the top windows on the display, whichever process shows them.
+Friend Module XWindows
+    Private Declare Function XOpenDisplay Lib "libX11" (ByVal name As IntPtr) As IntPtr
+    Private Declare Function XDefaultRootWindow Lib "libX11" (ByVal display As IntPtr) As IntPtr
+    Private Declare Function XQueryTree Lib "libX11" (ByVal display As IntPtr, ByVal w As IntPtr, ByRef root As IntPtr, ByRef parent As IntPtr, ByRef children As IntPtr, ByRef count As Integer) As Integer
+    Private Declare Function XFetchName Lib "libX11" (ByVal display As IntPtr, ByVal w As IntPtr, ByRef name As IntPtr) As Integer
+    Private Declare Function XCloseDisplay Lib "libX11" (ByVal display As IntPtr) As Integer
+
+    Friend Function Titles() As List(Of String)
+        Dim display As IntPtr = XOpenDisplay(IntPtr.Zero), root, parent, children, name As IntPtr, count As Integer
+        XQueryTree(display, XDefaultRootWindow(display), root, parent, children, count)
+        Dim names As New List(Of String)
+        For i As Integer = 0 To count - 1
+            If XFetchName(display, Runtime.InteropServices.Marshal.ReadIntPtr(children, i * IntPtr.Size), name) <> 0 Then names.Add(Runtime.InteropServices.Marshal.PtrToStringAnsi(name))
+        Next
+        XCloseDisplay(display)
+        Return names
+    End Function
+End Module
 
 ' The club stand-in, started once in this process on a free port with an empty data folder;
 ' ValdeRix's club setting points at it.

@@ -19,6 +19,7 @@ Public Class Form1
         ProgressBar1.Value = 0
 
         Dim update As Boolean = False
+        Dim failed As String = ""
         For i As Integer = 0 To totalRows - 1
             Application.DoEvents()
             System.Threading.Thread.Sleep(1)
@@ -49,12 +50,15 @@ Public Class Form1
                     System.IO.File.WriteAllBytes(targetPath, fileBytes)
                     System.IO.File.SetLastWriteTime(targetPath, creationDateString)
                 End If
-            Catch
+            Catch ex As Exception
+                failed &= vbCrLf & fileName & ": " & ex.Message
             End Try
 
 
         Next
-        If update Then
+        If failed <> "" Then
+            MsgBox("These files could not be updated:" & failed, MsgBoxStyle.Critical, "Update failed")
+        ElseIf update Then
             MsgBox("Update Complete")
         Else
             MsgBox("No update necessary")
