@@ -22,7 +22,7 @@ Public Class BannerDownload
             ' the same index.
             pic1 = wstxt.SendDir("C:\FTP.ValdeRix\SubReports\" & addlist(i_count))
             Dim i_countimg As Integer
-            For i_countimg = 0 To pic1(0).Length
+            For i_countimg = 0 To pic1(0).Length - 1
                 Try
                     ' The trailing separator makes the prefix test match whole folders: "A\"
                     ' rejects "A2\x".
@@ -32,8 +32,8 @@ Public Class BannerDownload
                     If filePath.StartsWith(dirPath, StringComparison.OrdinalIgnoreCase) Then
                         IO.File.WriteAllBytes(filePath, pic1(0)(i_countimg))
                     End If
-                Catch
-
+                Catch ex As Exception
+                    MsgBox(ex.Message)
                 End Try
             Next
             i_count += 1
