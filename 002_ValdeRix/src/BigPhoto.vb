@@ -7,9 +7,9 @@ Public Class BigPhoto
             PictureBox1.SizeMode = PictureBoxSizeMode.CenterImage
         Else
             Try
-                Dim fs As New IO.FileStream(PicPath, IO.FileMode.Open, IO.FileAccess.Read)
-                PictureBox1.Image = New Bitmap(System.Drawing.Image.FromStream(fs))
-                fs.Close()
+                Using fs As New IO.FileStream(PicPath, IO.FileMode.Open, IO.FileAccess.Read)
+                    PictureBox1.Image = New Bitmap(System.Drawing.Image.FromStream(fs))
+                End Using
             Catch
                 ' Any failure to open or decode the file falls back to the same placeholder.
                 PictureBox1.Image = My.Resources.NoImage
