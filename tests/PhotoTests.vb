@@ -344,6 +344,16 @@ Public Class PhotoTests
                              l.OK.PerformClick()
                          End If
                      End Sub
+        ' With no connection the sign-in says why, and the form can be used again.
+        Dim club As Object = Global.ValdeRix.My.MySettings.Default("ValdeRix_wsvalderix_WSValdeRix")
+        Global.ValdeRix.My.MySettings.Default("ValdeRix_wsvalderix_WSValdeRix") = "http://127.0.0.1:1/WSValdeRix.asmx"
+        f.ListView1.Items(0).Selected = True
+        f.btnSendToWeb.PerformClick()
+        Global.ValdeRix.My.MySettings.Default("ValdeRix_wsvalderix_WSValdeRix") = club
+        Assert.Single(said)
+        Assert.True(f.Enabled)
+        said.Clear()
+        f.ListView1.SelectedItems.Clear()
         f.btnSendToWeb.PerformClick()
         f.ListView1.Items(0).Selected = True
         f.btnSendToWeb.PerformClick()

@@ -505,92 +505,95 @@ check:      While True
     'This function is to send the image to the webserver.
     Private Sub btnSendToWeb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSendToWeb.Click
         Me.Enabled = False
-
-        If Not ListView1.SelectedItems.Count = 0 Then
-            'check to see if you have a userid
-            'now we need to find the image id before we send it to the db
-            Dim user, password, userid As String : Dim UserChecked As Boolean = False
-            ' A null UseroID means no server id is stored yet; it is looked up from the saved
-            ' credentials in tblUsers or, if none, through the login dialog.
-            If Cal.DataSet1.tblStaticInfo.Rows(0).Item("UseroID").GetType.ToString = "System.DBNull" Then
-                If Cal.DataSet1.tblUsers.Rows.Count <> 0 Then
-                    user = Cal.DataSet1.tblUsers.Rows(0).Item("User")
-                    password = Cal.DataSet1.tblUsers.Rows(0).Item("Password")
-                    Try
-                        ' When this lookup returns too little, UserChecked stays False and nothing
-                        ' is sent, with no message.
-                        Dim ds = NewDataSetReader(Connect("", "select oID from tblUsers where UserN = '" & Replace(user, "'", "''") & "' and Password = '" & Replace(password, "'", "''") & "'"))
-                        If ds(0).count() > 1 Then
-                            ' Kept in the local dataset so later uploads skip the lookup.
-                            Cal.DataSet1.tblStaticInfo.Rows(0).Item("UseroID") = ds(0)(1)
-                            If Cal.DataSet1.Location.Rows.Count > 0 Then Cal.DataSet1.WriteXml(Application.StartupPath & "\ValdeRix.xml")
-                            UserChecked = True
-                        End If
-                    Catch ex As Exception
-                        MsgBox("Cannot connect to www.huntcam.example, check your internet connection then try again.", MsgBoxStyle.Critical)
-                    End Try
-                Else
-get_info:           Dim f As New Login
-                    If f.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                        Dim ds As Object = NewDataSetReader(Connect("", "select oID from tblUsers where UserN = '" & Replace(f.txtUserName.Text, "'", "''") & "' and Password = '" & Replace(f.txtPassword.Text, "'", "''") & "'"))
-                        If ds(0).count > 1 Then
-                            Cal.DataSet1.tblStaticInfo.Rows(0).Item("UseroID") = ds(0)(1)
-                            If Cal.DataSet1.Location.Rows.Count > 0 Then Cal.DataSet1.WriteXml(Application.StartupPath & "\ValdeRix.xml")
-                            UserChecked = True
-                        Else
-                            MsgBox("User name or password is incorrect", MsgBoxStyle.Critical)
-                            UserChecked = False
+        ' A failure on the way (sign-in, copy, shrinking, upload or a query) is shown, and the
+        ' form is enabled again below.
+        Try
+            If Not ListView1.SelectedItems.Count = 0 Then
+                'check to see if you have a userid
+                'now we need to find the image id before we send it to the db
+                Dim user, password, userid As String : Dim UserChecked As Boolean = False
+                ' A null UseroID means no server id is stored yet; it is looked up from the saved
+                ' credentials in tblUsers or, if none, through the login dialog.
+                If Cal.DataSet1.tblStaticInfo.Rows(0).Item("UseroID").GetType.ToString = "System.DBNull" Then
+                    If Cal.DataSet1.tblUsers.Rows.Count <> 0 Then
+                        user = Cal.DataSet1.tblUsers.Rows(0).Item("User")
+                        password = Cal.DataSet1.tblUsers.Rows(0).Item("Password")
+                        Try
+                            ' When this lookup returns too little, UserChecked stays False and nothing
+                            ' is sent, with no message.
+                            Dim ds = NewDataSetReader(Connect("", "select oID from tblUsers where UserN = '" & Replace(user, "'", "''") & "' and Password = '" & Replace(password, "'", "''") & "'"))
+                            If ds(0).count() > 1 Then
+                                ' Kept in the local dataset so later uploads skip the lookup.
+                                Cal.DataSet1.tblStaticInfo.Rows(0).Item("UseroID") = ds(0)(1)
+                                If Cal.DataSet1.Location.Rows.Count > 0 Then Cal.DataSet1.WriteXml(Application.StartupPath & "\ValdeRix.xml")
+                                UserChecked = True
+                            End If
+                        Catch ex As Exception
+                            MsgBox("Cannot connect to www.huntcam.example, check your internet connection then try again.", MsgBoxStyle.Critical)
+                        End Try
+                    Else
+get_info:               Dim f As New Login
+                        If f.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                            Dim ds As Object = NewDataSetReader(Connect("", "select oID from tblUsers where UserN = '" & Replace(f.txtUserName.Text, "'", "''") & "' and Password = '" & Replace(f.txtPassword.Text, "'", "''") & "'"))
+                            If ds(0).count > 1 Then
+                                Cal.DataSet1.tblStaticInfo.Rows(0).Item("UseroID") = ds(0)(1)
+                                If Cal.DataSet1.Location.Rows.Count > 0 Then Cal.DataSet1.WriteXml(Application.StartupPath & "\ValdeRix.xml")
+                                UserChecked = True
+                            Else
+                                MsgBox("User name or password is incorrect", MsgBoxStyle.Critical)
+                                UserChecked = False
+                            End If
                         End If
                     End If
+                Else
+                    ' A UseroID that is an empty string rather than null jumps into the login branch
+                    ' above, so the user is asked to sign in again.
+                    If Cal.DataSet1.tblStaticInfo.Rows(0).Item("UseroID").ToString = "" Then GoTo get_info
+                    UserChecked = True
                 End If
-            Else
-                ' A UseroID that is an empty string rather than null jumps into the login branch
-                ' above, so the user is asked to sign in again.
-                If Cal.DataSet1.tblStaticInfo.Rows(0).Item("UseroID").ToString = "" Then GoTo get_info
-                UserChecked = True
-            End If
-            If UserChecked = True Then
-                userid = Cal.DataSet1.tblStaticInfo.Rows(0).Item("UseroID")
-                Dim filename As String = ListView1.SelectedItems(0).Name
-                Dim Name = ListView1.SelectedItems(0).Text
-                ' For example "Buck 1.jpg" becomes "Buck_1.jpg"; with user id 17 the local copy is
-                ' "17Buck_1.jpg" in the startup folder.
-                Name = Replace(Name, " ", "_")
-                'Then load user info
-                Dim path As String = Application.StartupPath()
-                ' A copy left under the same name by an earlier attempt is reused as it is.
-                If File.Exists(path & "\" & userid & Name) = False Then
-                    File.Copy(filename, path & "\" & userid & Name)
+                If UserChecked = True Then
+                    userid = Cal.DataSet1.tblStaticInfo.Rows(0).Item("UseroID")
+                    Dim filename As String = ListView1.SelectedItems(0).Name
+                    Dim Name = ListView1.SelectedItems(0).Text
+                    ' For example "Buck 1.jpg" becomes "Buck_1.jpg"; with user id 17 the local copy is
+                    ' "17Buck_1.jpg" in the startup folder.
+                    Name = Replace(Name, " ", "_")
+                    'Then load user info
+                    Dim path As String = Application.StartupPath()
+                    ' A copy left under the same name by an earlier attempt is reused as it is.
+                    If File.Exists(path & "\" & userid & Name) = False Then
+                        File.Copy(filename, path & "\" & userid & Name)
+                    End If
+                    ' The argument is the bare file name, so jdo.exe resolves it against the current
+                    ' directory, which must be the startup folder for it to find the copy made above.
+                    ' Shell waits for jdo.exe to finish before the upload below.
+                    Shell("jdo.exe -m 75 -rh 360 """ & userid & Name & """", AppWinStyle.Hide, True)
+                    SendFilesToServer(path & "\" & userid & Name, "C:\Inetpub\ValdeRix\MemberPhotos\" & userid & Name, False)
+                    ' The caption is the name minus its last four characters, e.g. "Buck_1.jpg" gives
+                    ' "Buck_1"; a name under four characters makes Strings.Left throw. Quotes are
+                    ' doubled so a name containing ' stays within the SQL literal.
+                    Connect("", "insert into tblPhoto (Image,caption,user_oID) Values('" & Replace(userid & Name, "'", "''") & "','" & Replace(Strings.Left(Name, Strings.Len(Name) - 4), "'", "''") & "','" & Replace(userid, "'", "''") & "')")
+
+                    Dim iD = NewDataSetReader(Connect("", "select oID from tblPhoto where Image = '" & Replace(userid & Name, "'", "''") & "' and caption = '" & Replace(Strings.Left(Name, Strings.Len(Name) - 4), "'", "''") & "' and user_oID = '" & Replace(userid, "'", "''") & "'"))
+                    ' Removed only after the upload and both queries; an exception before here leaves
+                    ' the copy for the next attempt to reuse.
+                    If File.Exists(path & "\" & userid & Name) Then File.Delete(path & "\" & userid & Name)
+
+                    Me.Enabled = True
+
+                    Dim Link As New Login
+
+                    Link.urltext = "www.huntcam.example/BigImage.aspx?Image=" & iD(0)(1)
+
+                    Link.ShowDialog()
                 End If
-                ' The argument is the bare file name, so jdo.exe resolves it against the current
-                ' directory, which must be the startup folder for it to find the copy made above.
-                Shell("jdo.exe -m 75 -rh 360 """ & userid & Name & """", AppWinStyle.Hide)
-                ' Shell returns without waiting for jdo.exe, so this fixed three-second pause is
-                ' all that holds the upload below until it finishes.
-                System.Threading.Thread.Sleep(3000)
-                SendFilesToServer(path & "\" & userid & Name, "C:\Inetpub\ValdeRix\MemberPhotos\" & userid & Name, False)
-                ' The caption is the name minus its last four characters, e.g. "Buck_1.jpg" gives
-                ' "Buck_1"; a name under four characters makes Strings.Left throw. Quotes are
-                ' doubled so a name containing ' stays within the SQL literal.
-                Connect("", "insert into tblPhoto (Image,caption,user_oID) Values('" & Replace(userid & Name, "'", "''") & "','" & Replace(Strings.Left(Name, Strings.Len(Name) - 4), "'", "''") & "','" & Replace(userid, "'", "''") & "')")
 
-                Dim iD = NewDataSetReader(Connect("", "select oID from tblPhoto where Image = '" & Replace(userid & Name, "'", "''") & "' and caption = '" & Replace(Strings.Left(Name, Strings.Len(Name) - 4), "'", "''") & "' and user_oID = '" & Replace(userid, "'", "''") & "'"))
-                ' Removed only after the upload and both queries; an exception before here leaves
-                ' the copy for the next attempt to reuse.
-                If File.Exists(path & "\" & userid & Name) Then File.Delete(path & "\" & userid & Name)
 
-                Me.Enabled = True
-
-                Dim Link As New Login
-
-                Link.urltext = "www.huntcam.example/BigImage.aspx?Image=" & iD(0)(1)
-
-                Link.ShowDialog()
+            Else : MsgBox("Please select a picture to send to your photogallery", MsgBoxStyle.Information)
             End If
-
-
-        Else : MsgBox("Please select a picture to send to your photogallery", MsgBoxStyle.Information)
-        End If
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+        End Try
         Me.Enabled = True
     End Sub
 
