@@ -179,6 +179,11 @@ Public Class PhotoTests
         f.TreeView1.SelectedNode = Node(root, "Creek")
         Dim thumb As Drawing.Bitmap = f.SmallImageList.Images(f.ListView1.Items(0).ImageKey)
         Assert.True(thumb.GetPixel(thumb.Width \ 2, thumb.Height \ 2).R > 200)
+        ' A broken picture is listed without a thumbnail, and those after it are listed too.
+        File.WriteAllText(Path.Combine(pics, "North", "IMG_0003.JPG"), "not a picture")
+        f.TreeView1.SelectedNode = Node(root, "North")
+        Assert.Equal({"IMG_0001.JPG", "IMG_0002.JPG", "IMG_0003.JPG"}, Texts(f.ListView1.Items))
+        Assert.False(f.ProgressBar1.Visible)
     End Sub
 
     ' Tile is kept as List with 100-pixel pictures (View 3, size 100).

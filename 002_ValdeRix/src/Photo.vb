@@ -76,8 +76,9 @@ Public Class Photo
                 Dim file() As String = Split(Replace(Files(X), "/", "\"), "\")
                 ' Thumbnail keys are the file's full path. Only the view menu handlers clear the
                 ' image list, so a key already present is reused instead of loading the file again.
+                ' A file that is no readable picture is listed without a thumbnail.
                 If SmallImageList.Images.Item(Files(X)) Is Nothing Then
-                    k.Load(Files(X)) : SmallImageList.Images.Add(Files(X), k.Image)
+                    Try : k.Load(Files(X)) : SmallImageList.Images.Add(Files(X), k.Image) : Catch : End Try
                 End If
                 ' Index X is the item just added only because Load_Folder cleared the list first.
                 ' Name holds the full path used by rename, delete, copy and drag; Text is the file
@@ -96,13 +97,13 @@ Public Class Photo
             Dim TNode As ListViewItem = Me.ListView1.SelectedItems(0)
             Dim name = Split(Replace(TNode.Name, "/", "\"), "\")
             Dim oldname = name(name.Length - 1)
-            ' The file is moved before Name and Text change, so a failed move leaves the item as
-            ' it was. A cancelled edit gives a null Label, which throws here and is swallowed.
+            ' The file is moved before Name and Text change, and a failed move cancels the edit,
+            ' so the item stays as it was. A cancelled edit gives a null Label, which throws here.
             IO.File.Move(TNode.Name, Strings.Replace(TNode.Name, oldname, CType(e.Label.ToString, String)))
             TNode.Name = Strings.Replace(TNode.Name, oldname, CType(e.Label.ToString, String))
             TNode.Text = CType(e.Label.ToString, String)
         Catch ex As Exception
-
+            e.CancelEdit = True
 
         End Try
 
