@@ -220,6 +220,12 @@ Public Class PhotoTests
         Assert.Equal("Feeder", creek.Text)
         Assert.True(Directory.Exists(Path.Combine(pics, "Feeder")))
         Assert.False(Directory.Exists(Path.Combine(pics, "Creek")))
+        ' The subfolders of a renamed folder are found under its new name.
+        Dim south As TreeNode = Node(root, "South")
+        f.TreeView1.SelectedNode = south
+        Raise(f.TreeView1, "OnAfterLabelEdit", New NodeLabelEditEventArgs(south, "Meadow"))
+        f.TreeView1.SelectedNode = south.Nodes(0)
+        Assert.Equal({"IMG_0005.JPG"}, Texts(f.ListView1.Items))
 
         Dim asked As String = Nothing
         answer = Sub(d)
@@ -231,6 +237,44 @@ Public Class PhotoTests
         Assert.Equal("Are you sure you want to delete the NewFolder(3)?", asked)
         Assert.False(Directory.Exists(Path.Combine(pics, "NewFolder(3)")))
         Assert.Null(Node(root, "NewFolder(3)"))
+
+        ' Folders removed outside the program: selecting one rebuilds the tree, and a refresh of
+        ' the parent shows each child with the folder it now holds and that folder's subfolders.
+        Directory.Delete(Path.Combine(pics, "Feeder"))
+        Directory.CreateDirectory(Path.Combine(pics, "North", "Stand"))
+        f.TreeView1.SelectedNode = Node(root, "Feeder")
+        root = f.TreeView1.Nodes(0)
+        Assert.Equal({"Meadow", "North"}, Texts(root.Nodes))
+        Directory.Delete(root.Nodes(0).Name, True)
+        f.TreeView1.SelectedNode = root.Nodes(1)
+        f.TreeView1.SelectedNode = root
+        Assert.Equal(Path.GetFileName(root.Nodes(0).Name), root.Nodes(0).Text)
+        Assert.Equal(Path.Combine(root.Nodes(0).Name, root.Nodes(0).Nodes(0).Text), root.Nodes(0).Nodes(0).Name)
+    End Sub
+
+    ' A click on blank tree space selects no folder: the folder menu items then do nothing, a
+    ' double click still shows the picture and a view choice shows the top folder.
+    <Fact>
+    Public Sub ABlankTreeClickLeavesNoFolderSelected()
+        Data(pics)
+        Dim f As Photo = Open()
+        f.TreeView1.SelectedNode = Node(f.TreeView1.Nodes(0), "North")
+        Raise(f.TreeView1, "OnMouseClick", New MouseEventArgs(MouseButtons.Right, 1, 2, f.TreeView1.Height - 2, 0))
+        Assert.Null(f.TreeView1.SelectedNode)
+        f.DeleteFolderToolStripMenuItem.PerformClick()
+        f.RenameFolderToolStripMenuItem.PerformClick()
+        f.OpenInExplorerToolStripMenuItem.PerformClick()
+        Assert.True(Directory.Exists(Path.Combine(pics, "North")))
+        Dim shown As String = Nothing
+        answer = Sub(d)
+                     shown = CType(d, BigPhoto).PicPath
+                     d.Close()
+                 End Sub
+        f.ListView1.Items(0).Selected = True
+        Raise(f.ListView1, "OnDoubleClick", EventArgs.Empty)
+        Assert.Equal(f.ListView1.Items(0).Name, shown)
+        f.ViewSmallIconToolStripMenuItem.PerformClick()
+        Assert.Equal({"IMG_0007.JPG"}, Texts(f.ListView1.Items))
     End Sub
 
     ' Dragging copies the selection (ItemDrag) and the tree's drop moves it; DoDragDrop runs a

@@ -33,6 +33,10 @@ Public Class Photo
     End Sub
     'this sub loads an image libary of the folders jpg's
     Private Sub Load_Folder()
+        ' A click on blank tree space leaves no node selected; the top folder is selected then.
+        If TreeView1.SelectedNode Is Nothing Then Me.TreeView1.SelectedNode = TreeView1.Nodes(0)
+        ' A folder removed from disk since the tree was read rebuilds the tree, as AfterSelect does.
+        If Not Directory.Exists(Me.TreeView1.SelectedNode.Name) Then BuildTree() : Exit Sub
         ListView1.Clear()
         Dim files As Array = Directory.GetFiles(Me.TreeView1.SelectedNode.Name)
         Dim jpg As ArrayList = New ArrayList
@@ -43,7 +47,6 @@ Public Class Photo
         Next i
         'If there is no files then don't even try to show a image
         If jpg.Count > 0 Then
-            If TreeView1.SelectedNode Is Nothing Then Me.TreeView1.SelectedNode = TreeView1.Nodes(0)
             'loading the view from the database
             If Cal.DataSet1.tblStaticInfo.Rows(0).Item("View").GetType.ToString <> "System.DBNull" Then
                 ' Stored numbers map to the View enum: 0 LargeIcon, 2 SmallIcon, 3 List.
@@ -112,8 +115,8 @@ Public Class Photo
     Private Sub ListView1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.DoubleClick
         If Me.ListView1.SelectedItems.Count > 0 Then
             Dim item As Integer = Me.ListView1.SelectedItems(0).Index
-            Dim form = New BigPhoto : PicandFaxViewer1.FileName.Text = Me.TreeView1.SelectedNode.Name & "\" & Me.ListView1.Items(item).Text
-            form.PicPath = Me.TreeView1.SelectedNode.Name & "\" & Me.ListView1.Items(item).Text : form.ShowDialog()
+            Dim form = New BigPhoto : PicandFaxViewer1.FileName.Text = Me.ListView1.Items(item).Name
+            form.PicPath = Me.ListView1.Items(item).Name : form.ShowDialog()
         End If
     End Sub
 
@@ -200,24 +203,34 @@ check:      While True
             Dim name = Split(Replace(TNode.Name, "/", "\"), "\")
             Dim oldname = name(name.Length - 1)
             ' Same order for folders: the directory moves first, and a cancelled edit throws on
-            ' the null Label and is ignored.
-            IO.Directory.Move(TNode.Name, Strings.Replace(TNode.Name, oldname, CType(e.Label.ToString, String)))
-            TNode.Name = Strings.Replace(TNode.Name, oldname, CType(e.Label.ToString, String))
+            ' the null Label; a failed move cancels the edit. Only the last segment is replaced.
+            Dim oldpath As String = TNode.Name
+            IO.Directory.Move(TNode.Name, Strings.Left(TNode.Name, Len(TNode.Name) - Len(oldname)) & CType(e.Label.ToString, String))
+            TNode.Name = Strings.Left(TNode.Name, Len(TNode.Name) - Len(oldname)) & CType(e.Label.ToString, String)
             TNode.Text = CType(e.Label.ToString, String)
-        Catch : End Try
+            ' Loaded subfolder nodes hold full paths too, so each takes the new path.
+            Dim nodes As New Stack(TNode.Nodes)
+            Do While nodes.Count > 0
+                Dim n As TreeNode = nodes.Pop() : n.Name = TNode.Name & Mid(n.Name, Len(oldpath) + 1)
+                For Each c As TreeNode In n.Nodes : nodes.Push(c) : Next
+            Loop
+        Catch : e.CancelEdit = True : End Try
     End Sub
     Private Sub TreeView1_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView1.AfterSelect
         'This sub actually add's a treenode to the treenode so that every time the user clicks on a node
         'it reloads the TreeView it helps keep the user from having to hit the refresh button. 
         Try
-            ' Only a node whose children are already loaded is refreshed. Child i is taken to
-            ' match the i-th folder on disk; if the disk now has more folders, Nodes(i) throws and
-            ' the Catch rebuilds the whole tree.
+            ' Only a node whose children are already loaded is refreshed. Child i is given the
+            ' i-th folder on disk, its path and its name, and drops the subfolders it had loaded
+            ' for another folder; if the disk now has more folders, Nodes(i) throws and the Catch
+            ' rebuilds the whole tree.
             If Me.TreeView1.SelectedNode.Nodes.Count > 0 Then
                 Dim Folders As String() = IO.Directory.GetDirectories(Me.TreeView1.SelectedNode.Name)
                 For i As Integer = 0 To Folders.Length - 1
-                    Dim file2() As String = Split(Folders(i), "\")
+                    Dim file2() As String = Split(Replace(Folders(i), "/", "\"), "\")
+                    If Me.TreeView1.SelectedNode.Nodes(i).Name <> Folders(i) Then Me.TreeView1.SelectedNode.Nodes(i).Nodes.Clear()
                     Me.TreeView1.SelectedNode.Nodes(i).Name = Folders(i)
+                    Me.TreeView1.SelectedNode.Nodes(i).Text = file2(file2.Length - 1)
                     If Me.TreeView1.SelectedNode.Nodes(i).Nodes.Count = 0 Then
                         Dim Folders2 As String() = IO.Directory.GetDirectories(Me.TreeView1.SelectedNode.Nodes(i).Name)
                         For j As Integer = 0 To Folders2.Length - 1
@@ -312,11 +325,13 @@ check:      While True
 
     Private Sub AddFolderToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddFolderToolStripMenuItem.Click
         Try
-            ' Names use the current child count: with 3 children the folder is "NewFolder(3)".
-            ' After Add the count is 4, so the next line uses Count - 1 to rebuild the same name.
-            IO.Directory.CreateDirectory(Me.TreeView1.SelectedNode.Name & "\NewFolder(" & TreeView1.SelectedNode.Nodes.Count & ")")
-            Me.TreeView1.SelectedNode.Nodes.Add("NewFolder(" & TreeView1.SelectedNode.Nodes.Count & ")")
-            Me.TreeView1.SelectedNode.Nodes(Me.TreeView1.SelectedNode.Nodes.Count - 1).Name = Me.TreeView1.SelectedNode.Name & "\NewFolder(" & TreeView1.SelectedNode.Nodes.Count - 1 & ")"
+            ' Names start at the current child count: with 3 children the folder is "NewFolder(3)",
+            ' or the next number whose folder does not exist yet.
+            Dim n As Integer = TreeView1.SelectedNode.Nodes.Count
+            Do While IO.Directory.Exists(Me.TreeView1.SelectedNode.Name & "\NewFolder(" & n & ")") : n += 1 : Loop
+            IO.Directory.CreateDirectory(Me.TreeView1.SelectedNode.Name & "\NewFolder(" & n & ")")
+            Me.TreeView1.SelectedNode.Nodes.Add("NewFolder(" & n & ")")
+            Me.TreeView1.SelectedNode.Nodes(Me.TreeView1.SelectedNode.Nodes.Count - 1).Name = Me.TreeView1.SelectedNode.Name & "\NewFolder(" & n & ")"
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -324,22 +339,23 @@ check:      While True
     End Sub
 
     Private Sub DeleteFolderToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteFolderToolStripMenuItem.Click
+        If TreeView1.SelectedNode Is Nothing Then Exit Sub
         Dim answer As DialogResult = MsgBox("Are you sure you want to delete the " & TreeView1.SelectedNode.Text & "?", MsgBoxStyle.YesNo)
         'delete the folder and everything in it.
         If answer = Windows.Forms.DialogResult.Yes Then
             If IO.Directory.Exists(TreeView1.SelectedNode.Name) Then
                 Try
                     IO.Directory.Delete(TreeView1.SelectedNode.Name, True)
+                    TreeView1.SelectedNode.Remove()
                 Catch ex As Exception
                     MsgBox(ex.Message, MsgBoxStyle.Critical)
                 End Try
-
-                TreeView1.SelectedNode.Remove()
             End If
         End If
     End Sub
 
     Private Sub RenameFolderToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RenameFolderToolStripMenuItem.Click
+        If TreeView1.SelectedNode Is Nothing Then Exit Sub
         TreeView1.SelectedNode.BeginEdit()
     End Sub
     Private Sub Copy()
@@ -425,14 +441,15 @@ check:      While True
         Dim tv As TreeView = CType(sender, TreeView)
         Dim pos As New Point(e.X, e.Y)
         Dim loc As Point = tv.PointToClient(pos)
-        ' Dropping on blank space gives Nothing; each Move then throws and is skipped, so no file
-        ' moves.
+        ' Dropping on blank space gives Nothing and moves no file; a move that fails is told.
         Dim myNode As TreeNode = CType(sender, TreeView).GetNodeAt(loc)
+        If myNode Is Nothing Then Exit Sub
         For X = 0 To CopyArray.Count - 1
             Dim filePart() As String = Split(Replace(CopyArray(X).Name, "/", "\"), "\")
             Try
                 File.Move(CopyArray(X).Name, myNode.Name & "\" & filePart(filePart.Length - 1))
-            Catch
+            Catch ex As Exception
+                MsgBox(ex.Message)
             End Try
 
         Next
@@ -637,6 +654,7 @@ get_info:               Dim f As New Login
 
     Private Sub OpenInExplorerToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenInExplorerToolStripMenuItem.Click
         'this literally just opens windows explorer to the desired folder
+        If Me.TreeView1.SelectedNode Is Nothing Then Exit Sub
         Dim proc As String = "explorer.exe """ & Me.TreeView1.SelectedNode.Name & """"
         Shell(proc, AppWinStyle.NormalFocus)
     End Sub
