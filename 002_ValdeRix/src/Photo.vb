@@ -586,6 +586,7 @@ get_info:               Dim f As New Login
                     ' directory, which must be the startup folder for it to find the copy made above.
                     ' Shell waits for jdo.exe to finish before the upload below.
                     Shell("jdo.exe -m 75 -rh 360 """ & userid & Name & """", AppWinStyle.Hide, True)
+                    System.Threading.Thread.Sleep(3000)
                     SendFilesToServer(path & "\" & userid & Name, "C:\Inetpub\ValdeRix\MemberPhotos\" & userid & Name, False)
                     ' The caption is the name minus its last four characters, e.g. "Buck_1.jpg" gives
                     ' "Buck_1"; a name under four characters makes Strings.Left throw. Quotes are
