@@ -5,7 +5,7 @@
 set -euo pipefail
 cd "$(dirname "$0")/.."
 bash scripts/install.sh
-out=002_ValdeRix/src/bin/Debug/net48
+out=ValdeRix/bin/Debug/net48
 [ -e $out/AutoUpdate.exe ] && [ -e stubs/ClubServer/bin/Debug/net48/ClubServer.exe ] || dotnet build ValdeRix.sln -nologo -v q
 if ! (exec 3<>/dev/tcp/127.0.0.1/8731) 2>/dev/null; then
   bash scripts/start-club.sh 8731 >/tmp/club-stand-in.log 2>&1 &

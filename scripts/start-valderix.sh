@@ -9,7 +9,7 @@ set -euo pipefail
 cd "$(dirname "$0")/.."
 root=$PWD
 bash scripts/install.sh
-exe=002_ValdeRix/src/bin/Debug/net48/ValdeRix.exe
+exe=ValdeRix/bin/Debug/net48/ValdeRix.exe
 [ -e "$exe" ] || dotnet build ValdeRix.sln -nologo -v q
 [ -e stubs/TileServer/bin/Debug/net48/TileServer.exe ] || dotnet build stubs/TileServer/TileServer.csproj -nologo -v q
 pids=()
