@@ -1,6 +1,6 @@
 // Stand-in for the club's SOAP web service WSValdeRix.asmx (a SQL database and a file store on a
 // Windows server), which can't be had here. Written from the two proxies that call it
-// (ValdeRix/wsvalderix, 004_AutoUpdate/src/WSValdeRix) and the SQL the project sends.
+// (ValdeRix/wsvalderix, AutoUpdate/WSValdeRix) and the SQL the project sends.
 // Serves SOAP 1.1 over HTTP on 127.0.0.1:<port>, answering in the XML namespace of each request:
 //   Connect(SQL)              runs the SQL on a SQLite database, returns the result as a DataSet
 //   SendFile(FileToSend)      returns a file's bytes
