@@ -4,7 +4,6 @@ namespace AxPREVIEWLib
   using System.Runtime.InteropServices;
   using System.ComponentModel;
   using System.Windows.Forms;
-  using System.Runtime.CompilerServices;
 
   /// <summary>
   /// Hosts the ActiveX control whose class id is given here and in the base constructor call; the
@@ -88,77 +87,17 @@ namespace AxPREVIEWLib
 
     /// <summary>
     /// The handlers are kept here, not on the control, so subscribing works even before the sink is
-    /// connected. Synchronized accessors lock on this instance while changing the list.
+    /// connected.
     /// </summary>
-    public event EventHandler OnClose
-    {
-      [MethodImpl(MethodImplOptions.Synchronized)]
-      add
-      {
-        onCloseEvent += value;
-      }
-      [MethodImpl(MethodImplOptions.Synchronized)]
-      remove
-      {
-        onCloseEvent -= value;
-      }
-    }
+    public event EventHandler OnClose;
 
-    public event EventHandler OnPreviewReady
-    {
-      [MethodImpl(MethodImplOptions.Synchronized)]
-      add
-      {
-        onPreviewReadyEvent += value;
-      }
-      [MethodImpl(MethodImplOptions.Synchronized)]
-      remove
-      {
-        onPreviewReadyEvent -= value;
-      }
-    }
+    public event EventHandler OnPreviewReady;
 
-    public event EventHandler OnError
-    {
-      [MethodImpl(MethodImplOptions.Synchronized)]
-      add
-      {
-        onErrorEvent += value;
-      }
-      [MethodImpl(MethodImplOptions.Synchronized)]
-      remove
-      {
-        onErrorEvent -= value;
-      }
-    }
+    public event EventHandler OnError;
 
-    public event EventHandler OnBestFitPress
-    {
-      [MethodImpl(MethodImplOptions.Synchronized)]
-      add
-      {
-        onBestFitPressEvent += value;
-      }
-      [MethodImpl(MethodImplOptions.Synchronized)]
-      remove
-      {
-        onBestFitPressEvent -= value;
-      }
-    }
+    public event EventHandler OnBestFitPress;
 
-    public event EventHandler OnActualSizePress
-    {
-      [MethodImpl(MethodImplOptions.Synchronized)]
-      add
-      {
-        onActualSizePressEvent += value;
-      }
-      [MethodImpl(MethodImplOptions.Synchronized)]
-      remove
-      {
-        onActualSizePressEvent -= value;
-      }
-    }
+    public event EventHandler OnActualSizePress;
 
     /// <summary>
     /// Passes both arguments to the control unchanged; no checks are made on the file name or the
@@ -276,51 +215,42 @@ namespace AxPREVIEWLib
     /// </summary>
     internal void RaiseOnOnClose(object sender, EventArgs e)
     {
-      if (onCloseEvent != null)
+      if (OnClose != null)
       {
-        onCloseEvent(sender, e);
+        OnClose(sender, e);
       }
     }
 
     internal void RaiseOnOnPreviewReady(object sender, EventArgs e)
     {
-      if (onPreviewReadyEvent != null)
+      if (OnPreviewReady != null)
       {
-        onPreviewReadyEvent(sender, e);
+        OnPreviewReady(sender, e);
       }
     }
 
     internal void RaiseOnOnError(object sender, EventArgs e)
     {
-      if (onErrorEvent != null)
+      if (OnError != null)
       {
-        onErrorEvent(sender, e);
+        OnError(sender, e);
       }
     }
 
     internal void RaiseOnOnBestFitPress(object sender, EventArgs e)
     {
-      if (onBestFitPressEvent != null)
+      if (OnBestFitPress != null)
       {
-        onBestFitPressEvent(sender, e);
+        OnBestFitPress(sender, e);
       }
     }
 
     internal void RaiseOnOnActualSizePress(object sender, EventArgs e)
     {
-      if (onActualSizePressEvent != null)
+      if (OnActualSizePress != null)
       {
-        onActualSizePressEvent(sender, e);
+        OnActualSizePress(sender, e);
       }
     }
-
-    /// <summary>
-    /// These fields back the custom event accessors above, and the Raise methods read them.
-    /// </summary>
-    private EventHandler onCloseEvent;
-    private EventHandler onPreviewReadyEvent;
-    private EventHandler onErrorEvent;
-    private EventHandler onBestFitPressEvent;
-    private EventHandler onActualSizePressEvent;
   }
 }
