@@ -23,37 +23,27 @@ namespace AxPREVIEWLib
     /// </summary>
     public virtual void OnClose()
     {
-      System.EventArgs e = new System.EventArgs();
-
-      parent.RaiseOnOnClose(parent, e);
+      parent.RaiseOnOnClose(parent, new EventArgs());
     }
 
     public virtual void OnPreviewReady()
     {
-      System.EventArgs e = new System.EventArgs();
-
-      parent.RaiseOnOnPreviewReady(parent, e);
+      parent.RaiseOnOnPreviewReady(parent, new EventArgs());
     }
 
     public virtual void OnError()
     {
-      System.EventArgs e = new System.EventArgs();
-
-      parent.RaiseOnOnError(parent, e);
+      parent.RaiseOnOnError(parent, new EventArgs());
     }
 
     public virtual void OnBestFitPress()
     {
-      System.EventArgs e = new System.EventArgs();
-
-      parent.RaiseOnOnBestFitPress(parent, e);
+      parent.RaiseOnOnBestFitPress(parent, new EventArgs());
     }
 
     public virtual void OnActualSizePress()
     {
-      System.EventArgs e = new System.EventArgs();
-
-      parent.RaiseOnOnActualSizePress(parent, e);
+      parent.RaiseOnOnActualSizePress(parent, new EventArgs());
     }
   }
 }
