@@ -32,9 +32,7 @@ namespace PREVIEWLib
             if (onCloseDelegate != null)
             {
                 onCloseDelegate();
-                return;
             }
-            return;
         }
 
         public void OnPreviewReady()
@@ -43,9 +41,7 @@ namespace PREVIEWLib
             if (onPreviewReadyDelegate != null)
             {
                 onPreviewReadyDelegate();
-                return;
             }
-            return;
         }
 
         public void OnError()
@@ -54,9 +50,7 @@ namespace PREVIEWLib
             if (onErrorDelegate != null)
             {
                 onErrorDelegate();
-                return;
             }
-            return;
         }
 
         public void OnBestFitPress()
@@ -65,9 +59,7 @@ namespace PREVIEWLib
             if (onBestFitPressDelegate != null)
             {
                 onBestFitPressDelegate();
-                return;
             }
-            return;
         }
 
         public void OnActualSizePress()
@@ -76,9 +68,7 @@ namespace PREVIEWLib
             if (onActualSizePressDelegate != null)
             {
                 onActualSizePressDelegate();
-                return;
             }
-            return;
         }
 
         internal DPreviewEvents_SinkHelper()
