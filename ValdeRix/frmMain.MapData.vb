@@ -61,10 +61,10 @@ Partial Public Class frmMain
         Dim aList As ArrayList = New ArrayList
         Dim NewPOINT As Point
         Dim newlabel As Label
-        Dim R2 As Integer
-        Dim G As Integer
-        Dim B2 As Integer
-        Dim R3 As Integer
+        Dim alpha As Integer
+        Dim blue As Integer
+        Dim green As Integer
+        Dim red As Integer
         Dim FontString As String
         Dim fields() As String = New String() {"Name", "locX", "locY", "Text", "Tag", "Font_Size", "Font_Name", "Font_Color", "Font_Italic", "Font_Bold", "Font_Underline"}
 
@@ -120,14 +120,12 @@ Partial Public Class frmMain
                     ' mnuSave_Click. An unnamed colour looks like "ff0a141e;Color [A=255, R=10,
                     ' G=20, B=30]", so "[A=" is never at position 1.
                     If InStr(aList(i).Item(7), "[A=") > 1 Then
-                        R2 = (Mid(aList(i).Item(7), InStr(aList(i).Item(7), "[A=") + 3, InStr(aList(i).Item(7), ", R=") - (InStr(aList(i).Item(7), "[A=") + 3)))
-                        G = (Mid(aList(i).Item(7), InStr(aList(i).Item(7), " B=") + 3, InStr(aList(i).Item(7), "]") - (InStr(aList(i).Item(7), " B=") + 3)))
-                        B2 = (Mid(aList(i).Item(7), InStr(aList(i).Item(7), " G=") + 3, InStr(aList(i).Item(7), ", B=") - (InStr(aList(i).Item(7), " G=") + 3)))
-                        R3 = (Mid(aList(i).Item(7), InStr(aList(i).Item(7), " R=") + 3, InStr(aList(i).Item(7), ", G=") - (InStr(aList(i).Item(7), " R=") + 3)))
-                        ' The variables do not match their letters: R2 holds A, R3 holds R, B2
-                        ' holds G and G holds B. The example above gives FromArgb(255, 10, 20,
-                        ' 30).
-                        newlabel.ForeColor = Color.FromArgb(R2, R3, B2, G)
+                        alpha = (Mid(aList(i).Item(7), InStr(aList(i).Item(7), "[A=") + 3, InStr(aList(i).Item(7), ", R=") - (InStr(aList(i).Item(7), "[A=") + 3)))
+                        blue = (Mid(aList(i).Item(7), InStr(aList(i).Item(7), " B=") + 3, InStr(aList(i).Item(7), "]") - (InStr(aList(i).Item(7), " B=") + 3)))
+                        green = (Mid(aList(i).Item(7), InStr(aList(i).Item(7), " G=") + 3, InStr(aList(i).Item(7), ", B=") - (InStr(aList(i).Item(7), " G=") + 3)))
+                        red = (Mid(aList(i).Item(7), InStr(aList(i).Item(7), " R=") + 3, InStr(aList(i).Item(7), ", G=") - (InStr(aList(i).Item(7), " R=") + 3)))
+                        ' The example above gives FromArgb(255, 10, 20, 30).
+                        newlabel.ForeColor = Color.FromArgb(alpha, red, green, blue)
                     Else
                         ' For a named colour such as "Red;Color [Red]", the text after "[" with
                         ' "]" removed is "Red", which is passed to FromName.
