@@ -4,13 +4,6 @@ Imports Microsoft.VisualBasic
 Partial Public Class frmMain
 	Inherits System.Windows.Forms.Form
 
-
-	' Holds which toolbar tool user currently has selected
-
-
-
-
-
     Private Sub ToolBar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar.ButtonClick
 
         Call ClosePanel1()

@@ -125,6 +125,7 @@ Partial Public Class frmMain
     Friend WithEvents Picture2ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolBarButton12 As System.Windows.Forms.ToolBarButton
     Friend WithEvents CalSchema As ValdeRix.CalSchema
+    ' Holds which toolbar tool user currently has selected
     Private SelectedTool As Tools
     Friend WithEvents RubToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ScrapeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
