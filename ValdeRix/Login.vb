@@ -1,6 +1,6 @@
 ''' <summary>
-''' Photo's dialog for the club's web gallery: signing in (txtUserName, txtPassword, OK or
-''' Cancel), or, with urltext set before it is shown, the link of the picture just sent.
+''' The club's sign-in dialog (txtUserName, txtPassword, OK or Cancel), which Photo and ClubSync
+''' show; or, with urltext set before it is shown, the gallery link of the picture Photo just sent.
 ''' </summary>
 Public Class Login
     Public urltext As String = ""
