@@ -54,7 +54,7 @@ Module modViewport
                 ' to let the bar reach exactly DownSpan; e.g. canvas 1000, workspace 600,
                 ' LargeChange 10 gives Maximum 409 and a top Value of 400.
                 DownPan.Maximum = CInt(DownSpan + (DownPan.LargeChange - 1))
-                DownPan.Enabled = CBool(-1)
+                DownPan.Enabled = True
                 ' Keeps the source offset within the new span when the canvas shrinks or the
                 ' workspace grows, so the copied region never runs past the canvas bottom.
                 If DownPan.Value > DownSpan Then DownPan.Value = CInt(DownSpan)
@@ -64,19 +64,19 @@ Module modViewport
                 ' at full size with no room to scroll.
                 DownPan.Value = DownPan.Minimum
                 DestREC.Height = CanvasBMP.Height
-                DownPan.Enabled = CBool(0)
+                DownPan.Enabled = False
             End If
             If CanvasBMP.Width > Workspace.Width Then
                 RightSpan = CanvasBMP.Width - Workspace.Width
                 ' Same rule as the vertical bar: the reachable Value tops out at RightSpan.
                 RightPan.Maximum = CInt(RightSpan + (RightPan.LargeChange - 1))
-                RightPan.Enabled = CBool(-1)
+                RightPan.Enabled = True
                 If RightPan.Value > RightSpan Then RightPan.Value = CInt(RightSpan)
                 DestREC.Width = Workspace.Width
             Else
                 RightPan.Value = RightPan.Minimum
                 DestREC.Width = CanvasBMP.Width
-                RightPan.Enabled = CBool(0)
+                RightPan.Enabled = False
             End If
 
             'Updates backbuffer; an empty workspace keeps the buffer it has
@@ -91,7 +91,7 @@ Module modViewport
             ' The buffer becomes the control's image, so later draws into BufferGO persist across
             ' repaints.
             Workspace.Image = BufferBMP
-            Workspace.Enabled = CBool(-1)
+            Workspace.Enabled = True
 
         Else
             DisableViewport()
@@ -155,9 +155,9 @@ Module modViewport
     Private Sub DisableViewport()
 
         'Disables workspace
-        If Not Workspace Is Nothing Then Workspace.Enabled = CBool(0)
-        If Not DownPan Is Nothing Then DownPan.Enabled = CBool(0)
-        If Not RightPan Is Nothing Then RightPan.Enabled = CBool(0)
+        If Not Workspace Is Nothing Then Workspace.Enabled = False
+        If Not DownPan Is Nothing Then DownPan.Enabled = False
+        If Not RightPan Is Nothing Then RightPan.Enabled = False
 
     End Sub
 
