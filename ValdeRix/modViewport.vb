@@ -168,14 +168,14 @@ Module modViewport
         End Get
         Set(ByVal WorkspaceIn As PictureBox)
             Workspace = WorkspaceIn
-            Dim Color1 As Color = Color.FromArgb(CInt(Byte.MaxValue), 128, 128, 128)
-            Dim Color2 As Color = Color.FromArgb(CInt(Byte.MaxValue), 127, 128, 128)
-            Dim Color3 As Color = Color.FromArgb(CInt(Byte.MaxValue), 128, 127, 128)
-            Dim Color4 As Color = Color.FromArgb(CInt(Byte.MaxValue), 128, 128, 127)
-            Dim Color5 As Color = Color.FromArgb(CInt(Byte.MaxValue), 128, 127, 127)
-            Dim Color6 As Color = Color.FromArgb(CInt(Byte.MaxValue), 127, 128, 127)
-            Dim Color7 As Color = Color.FromArgb(CInt(Byte.MaxValue), 127, 127, 128)
-            Dim Color8 As Color = Color.FromArgb(CInt(Byte.MaxValue), 127, 127, 127)
+            Dim Color1 As Color = Color.FromArgb(Byte.MaxValue, 128, 128, 128)
+            Dim Color2 As Color = Color.FromArgb(Byte.MaxValue, 127, 128, 128)
+            Dim Color3 As Color = Color.FromArgb(Byte.MaxValue, 128, 127, 128)
+            Dim Color4 As Color = Color.FromArgb(Byte.MaxValue, 128, 128, 127)
+            Dim Color5 As Color = Color.FromArgb(Byte.MaxValue, 128, 127, 127)
+            Dim Color6 As Color = Color.FromArgb(Byte.MaxValue, 127, 128, 127)
+            Dim Color7 As Color = Color.FromArgb(Byte.MaxValue, 127, 127, 128)
+            Dim Color8 As Color = Color.FromArgb(Byte.MaxValue, 127, 127, 127)
             ' The back colour changes only when the system AppWorkspace colour is one of these
             ' eight grays, each channel 127 or 128.
             If SystemColors.AppWorkspace.ToArgb = Color1.ToArgb Or _
@@ -186,7 +186,7 @@ Module modViewport
                SystemColors.AppWorkspace.ToArgb = Color6.ToArgb Or _
                SystemColors.AppWorkspace.ToArgb = Color7.ToArgb Or _
                SystemColors.AppWorkspace.ToArgb = Color8.ToArgb Then
-                Workspace.BackColor = Color.FromArgb(CInt(Byte.MaxValue), 100, 100, 100)
+                Workspace.BackColor = Color.FromArgb(Byte.MaxValue, 100, 100, 100)
             End If
         End Set
     End Property
