@@ -7,7 +7,7 @@ Partial Class Calender
     Friend WithEvents Button2 As System.Windows.Forms.Button
     Friend WithEvents Button3 As System.Windows.Forms.Button
 
-    'The weekday labels and the 42 day cells are added by AddDays (Calender.4.vb).
+    'The weekday labels and the 42 day cells are added by AddDays (Calender.MonthView.vb).
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.DataSet1 = New ValdeRix.DataSet1
