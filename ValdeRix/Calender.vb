@@ -19,8 +19,8 @@ Partial Public Class Calender
         Dim frst() As String
         Dim ids() As Object
         Dim mys As ArrayList
-        aday = CStr("1/1/1900")
-        eday = CStr("1/1/1900")
+        aday = "1/1/1900"
+        eday = "1/1/1900"
         st = ""
         mys = New ArrayList
 
