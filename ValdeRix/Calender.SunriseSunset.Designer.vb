@@ -74,15 +74,15 @@ Inherits System.Windows.Forms.UserControl
 
             If Longitude <> 0 And Latitude <> 0 Then
                 Dim SunRise_Set As String = ValdeRix.functions.SunTimes(Defaultday, Longitude, Latitude)
-                Dim obj() As String = Split(SunRise_Set, ",")
+                Dim Times() As String = Split(SunRise_Set, ",")
 
-                If obj(0) = "No sunrise" Then
+                If Times(0) = "No sunrise" Then
                     MsgBox("Invalid Latitude and Longitude. ex. switch your latitude and longitude.")
 
                     LocationSetup.cal = Me
                     LocationSetup.ShowDialog()
                 Else
-                    MsgBox("Sunrise: " & obj(0) & " AM" & vbCrLf & "Sunset:  " & obj(1) & " PM")
+                    MsgBox("Sunrise: " & Times(0) & " AM" & vbCrLf & "Sunset:  " & Times(1) & " PM")
                 End If
             Else
                 MsgBox("Please setup a longitude and latitude for your location.")
