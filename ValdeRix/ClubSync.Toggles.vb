@@ -17,23 +17,23 @@ Partial Public Class ClubSync
     ''' oID and other text updates it. A non-empty oID must match an existing key, as the lookups
     ''' are used unchecked.
     ''' </summary>
-    Public Sub AddCalenderText(ByVal oID As String, ByVal sender As String, ByVal MyDate As Date)
+    Public Sub AddCalenderText(ByVal oID As String, ByVal noteText As String, ByVal MyDate As Date)
         If oID = "" Then
-            If Trim(sender) <> "" Then
+            If Trim(noteText) <> "" Then
                 Dim newrow As DataRow
                 newrow = CalData.tbldata.NewRow()
                 ' Column 1 holds the date as an eight-digit year-month-day string, column 2 the
                 ' note text.
                 newrow(1) = Format(MyDate, "yyyyMMdd")
-                newrow(2) = sender
+                newrow(2) = noteText
                 CalData.tbldata.Rows.Add(newrow)
             End If
         Else
-            If Trim(sender) = "" Then
+            If Trim(noteText) = "" Then
                 CalData.tbldata.Rows.Find(oID).Delete()
             Else
                 CalData.tbldata.FindByoID(CInt(oID))(1) = Format(MyDate, "yyyyMMdd")
-                CalData.tbldata.FindByoID(CInt(oID))(2) = sender
+                CalData.tbldata.FindByoID(CInt(oID))(2) = noteText
             End If
 
         End If
