@@ -362,7 +362,7 @@ Partial Public Class ClubSync
 
         While remote_Calstart <> remote_calender_data(0).count
 
-            Dim localtext As String = ""
+            Dim local_oID As String = ""
             Dim remotetext As String = ""
 
             Dim old_calender_data As New ArrayList
@@ -378,7 +378,7 @@ Partial Public Class ClubSync
             If Not old_calender_data Is Nothing Then
 
                 If old_calender_data.Count > 1 Then
-                    localtext = old_calender_data(1)(0)
+                    local_oID = old_calender_data(1)(0)
                     remotetext = old_calender_data(1)(1)
                 End If
 
@@ -402,7 +402,7 @@ Partial Public Class ClubSync
                 remotetext = "<HC>" & remote_calender_data(1)(remote_Calstart) & "</HC>" & vbCrLf & remotetext
             End If
 
-            AddCalenderText(localtext, remotetext, remote_date)
+            AddCalenderText(local_oID, remotetext, remote_date)
 
             remote_Calstart = remote_Calstart + 1
 
