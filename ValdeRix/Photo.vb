@@ -102,9 +102,9 @@ Public Class Photo
             Dim oldname = name(name.Length - 1)
             ' The file is moved before Name and Text change, and a failed move cancels the edit,
             ' so the item stays as it was. A cancelled edit gives a null Label, which throws here.
-            IO.File.Move(TNode.Name, Strings.Replace(TNode.Name, oldname, CType(e.Label.ToString, String)))
-            TNode.Name = Strings.Replace(TNode.Name, oldname, CType(e.Label.ToString, String))
-            TNode.Text = CType(e.Label.ToString, String)
+            IO.File.Move(TNode.Name, Strings.Replace(TNode.Name, oldname, e.Label.ToString))
+            TNode.Name = Strings.Replace(TNode.Name, oldname, e.Label.ToString)
+            TNode.Text = e.Label.ToString
         Catch ex As Exception
             e.CancelEdit = True
 
@@ -205,9 +205,9 @@ check:      While True
             ' Same order for folders: the directory moves first, and a cancelled edit throws on
             ' the null Label; a failed move cancels the edit. Only the last segment is replaced.
             Dim oldpath As String = TNode.Name
-            IO.Directory.Move(TNode.Name, Strings.Left(TNode.Name, Len(TNode.Name) - Len(oldname)) & CType(e.Label.ToString, String))
-            TNode.Name = Strings.Left(TNode.Name, Len(TNode.Name) - Len(oldname)) & CType(e.Label.ToString, String)
-            TNode.Text = CType(e.Label.ToString, String)
+            IO.Directory.Move(TNode.Name, Strings.Left(TNode.Name, Len(TNode.Name) - Len(oldname)) & e.Label.ToString)
+            TNode.Name = Strings.Left(TNode.Name, Len(TNode.Name) - Len(oldname)) & e.Label.ToString
+            TNode.Text = e.Label.ToString
             ' Loaded subfolder nodes hold full paths too, so each takes the new path.
             Dim nodes As New Stack(TNode.Nodes)
             Do While nodes.Count > 0
