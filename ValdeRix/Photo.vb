@@ -257,11 +257,11 @@ check:      While True
     Private Sub CheckView()
 
         Select Case Cal.DataSet1.tblStaticInfo.Rows(0).Item("View")
-            Case 0
+            Case View.LargeIcon
                 ViewToolStripMenuItem.Checked = True
-            Case 2
+            Case View.SmallIcon
                 ViewSmallIconToolStripMenuItem.Checked = True
-            Case 3
+            Case View.List
                 ListToolStripMenuItem.Checked = True
         End Select
     End Sub
@@ -276,7 +276,7 @@ check:      While True
         Me.SmallImageList.Images.Clear()
         ' Written before Load_Folder below, which reads View and ViewSize back from this row and
         ' applies them.
-        Cal.DataSet1.tblStaticInfo.Rows(0).Item("View") = 0
+        Cal.DataSet1.tblStaticInfo.Rows(0).Item("View") = View.LargeIcon
         Cal.DataSet1.tblStaticInfo.Rows(0).Item("ViewSize") = 64
         If Cal.DataSet1.Location.Rows.Count > 0 Then Cal.DataSet1.WriteXml(Application.StartupPath & "\ValdeRix.xml")
 
@@ -290,7 +290,7 @@ check:      While True
 
         Me.SmallImageList.ImageSize = New Size(32, 32)
         Me.SmallImageList.Images.Clear()
-        Cal.DataSet1.tblStaticInfo.Rows(0).Item("View") = 2
+        Cal.DataSet1.tblStaticInfo.Rows(0).Item("View") = View.SmallIcon
         Cal.DataSet1.tblStaticInfo.Rows(0).Item("ViewSize") = 32
         If Cal.DataSet1.Location.Rows.Count > 0 Then Cal.DataSet1.WriteXml(Application.StartupPath & "\ValdeRix.xml")
 
@@ -302,7 +302,7 @@ check:      While True
         Me.ListView1.View = View.List
         Me.SmallImageList.ImageSize = New Size(32, 32)
         Me.SmallImageList.Images.Clear()
-        Cal.DataSet1.tblStaticInfo.Rows(0).Item("View") = 3
+        Cal.DataSet1.tblStaticInfo.Rows(0).Item("View") = View.List
         Cal.DataSet1.tblStaticInfo.Rows(0).Item("ViewSize") = 32
         If Cal.DataSet1.Location.Rows.Count > 0 Then Cal.DataSet1.WriteXml(Application.StartupPath & "\ValdeRix.xml")
 
@@ -316,7 +316,7 @@ check:      While True
         Me.SmallImageList.Images.Clear()
         ' Tile saves View 3 like List, only with size 100, so after a reload the view is List with
         ' 100-pixel images and the List item gets the check.
-        Cal.DataSet1.tblStaticInfo.Rows(0).Item("View") = 3
+        Cal.DataSet1.tblStaticInfo.Rows(0).Item("View") = View.List
         Cal.DataSet1.tblStaticInfo.Rows(0).Item("ViewSize") = 100
         If Cal.DataSet1.Location.Rows.Count > 0 Then Cal.DataSet1.WriteXml(Application.StartupPath & "\ValdeRix.xml")
 
