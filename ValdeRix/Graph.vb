@@ -22,8 +22,8 @@ Public Class Graph
             ' scale factors for shifting the values to fit into the graph
             Dim yscale As Double
             Dim xscale As Double
-            Dim usexscale As Decimal
             Dim useyscale As Decimal
+            Dim usexscale As Decimal
             ' index variable, max, min values
             Dim i As Integer = 0
             Dim max1 As Double = -10000
@@ -70,8 +70,8 @@ Public Class Graph
                 Exit Sub
             End If
             ' scale conversions
-            usexscale = CDec(200 / yscale)
-            useyscale = CDec(350 / xscale)
+            useyscale = CDec(200 / yscale)
+            usexscale = CDec(350 / xscale)
             ' distances for shifting the values to fit into the graph
             Dim ydist As Double = -min1
             Dim xdist As Double = -min2
@@ -88,8 +88,8 @@ Public Class Graph
                 ldot.BackColor = Color.Red
                 Dim p As New Point
                 ' plots the points by creating and placing labels
-                p.Y = (((values(0)(i) + ydist) * usexscale) - 200) * -1
-                p.X = (values(1)(i) + xdist) * useyscale
+                p.Y = (((values(0)(i) + ydist) * useyscale) - 200) * -1
+                p.X = (values(1)(i) + xdist) * usexscale
                 ldot.Location = p
                 Me.Controls.Add(ldot)
                 i += 1
