@@ -42,7 +42,7 @@ Public Class Getmap
 
 
         HZoom = New Hashtable()
-        ' Only Scales 11 to 19 are offered, scale2m through scale256m. This y is local and leaves
+        ' Only Scales 11 to 19 are offered, scale2m through scale512m. This y is local and leaves
         ' the field untouched.
         For y As Integer = 11 To 19
             HZoom.Add(Scales(y), y)
