@@ -102,9 +102,9 @@ Public Class Photo
             Dim oldname = name(name.Length - 1)
             ' The file is moved before Name and Text change, and a failed move cancels the edit,
             ' so the item stays as it was. A cancelled edit gives a null Label, which throws here.
-            IO.File.Move(TNode.Name, Strings.Replace(TNode.Name, oldname, CType(e.Label.ToString, String)))
-            TNode.Name = Strings.Replace(TNode.Name, oldname, CType(e.Label.ToString, String))
-            TNode.Text = CType(e.Label.ToString, String)
+            IO.File.Move(TNode.Name, Strings.Replace(TNode.Name, oldname, e.Label.ToString))
+            TNode.Name = Strings.Replace(TNode.Name, oldname, e.Label.ToString)
+            TNode.Text = e.Label.ToString
         Catch ex As Exception
             e.CancelEdit = True
 
@@ -205,9 +205,9 @@ check:      While True
             ' Same order for folders: the directory moves first, and a cancelled edit throws on
             ' the null Label; a failed move cancels the edit. Only the last segment is replaced.
             Dim oldpath As String = TNode.Name
-            IO.Directory.Move(TNode.Name, Strings.Left(TNode.Name, Len(TNode.Name) - Len(oldname)) & CType(e.Label.ToString, String))
-            TNode.Name = Strings.Left(TNode.Name, Len(TNode.Name) - Len(oldname)) & CType(e.Label.ToString, String)
-            TNode.Text = CType(e.Label.ToString, String)
+            IO.Directory.Move(TNode.Name, Strings.Left(TNode.Name, Len(TNode.Name) - Len(oldname)) & e.Label.ToString)
+            TNode.Name = Strings.Left(TNode.Name, Len(TNode.Name) - Len(oldname)) & e.Label.ToString
+            TNode.Text = e.Label.ToString
             ' Loaded subfolder nodes hold full paths too, so each takes the new path.
             Dim nodes As New Stack(TNode.Nodes)
             Do While nodes.Count > 0
@@ -257,11 +257,11 @@ check:      While True
     Private Sub CheckView()
 
         Select Case Cal.DataSet1.tblStaticInfo.Rows(0).Item("View")
-            Case 0
+            Case View.LargeIcon
                 ViewToolStripMenuItem.Checked = True
-            Case 2
+            Case View.SmallIcon
                 ViewSmallIconToolStripMenuItem.Checked = True
-            Case 3
+            Case View.List
                 ListToolStripMenuItem.Checked = True
         End Select
     End Sub
@@ -276,7 +276,7 @@ check:      While True
         Me.SmallImageList.Images.Clear()
         ' Written before Load_Folder below, which reads View and ViewSize back from this row and
         ' applies them.
-        Cal.DataSet1.tblStaticInfo.Rows(0).Item("View") = 0
+        Cal.DataSet1.tblStaticInfo.Rows(0).Item("View") = View.LargeIcon
         Cal.DataSet1.tblStaticInfo.Rows(0).Item("ViewSize") = 64
         If Cal.DataSet1.Location.Rows.Count > 0 Then Cal.DataSet1.WriteXml(Application.StartupPath & "\ValdeRix.xml")
 
@@ -290,7 +290,7 @@ check:      While True
 
         Me.SmallImageList.ImageSize = New Size(32, 32)
         Me.SmallImageList.Images.Clear()
-        Cal.DataSet1.tblStaticInfo.Rows(0).Item("View") = 2
+        Cal.DataSet1.tblStaticInfo.Rows(0).Item("View") = View.SmallIcon
         Cal.DataSet1.tblStaticInfo.Rows(0).Item("ViewSize") = 32
         If Cal.DataSet1.Location.Rows.Count > 0 Then Cal.DataSet1.WriteXml(Application.StartupPath & "\ValdeRix.xml")
 
@@ -302,7 +302,7 @@ check:      While True
         Me.ListView1.View = View.List
         Me.SmallImageList.ImageSize = New Size(32, 32)
         Me.SmallImageList.Images.Clear()
-        Cal.DataSet1.tblStaticInfo.Rows(0).Item("View") = 3
+        Cal.DataSet1.tblStaticInfo.Rows(0).Item("View") = View.List
         Cal.DataSet1.tblStaticInfo.Rows(0).Item("ViewSize") = 32
         If Cal.DataSet1.Location.Rows.Count > 0 Then Cal.DataSet1.WriteXml(Application.StartupPath & "\ValdeRix.xml")
 
@@ -316,7 +316,7 @@ check:      While True
         Me.SmallImageList.Images.Clear()
         ' Tile saves View 3 like List, only with size 100, so after a reload the view is List with
         ' 100-pixel images and the List item gets the check.
-        Cal.DataSet1.tblStaticInfo.Rows(0).Item("View") = 3
+        Cal.DataSet1.tblStaticInfo.Rows(0).Item("View") = View.List
         Cal.DataSet1.tblStaticInfo.Rows(0).Item("ViewSize") = 100
         If Cal.DataSet1.Location.Rows.Count > 0 Then Cal.DataSet1.WriteXml(Application.StartupPath & "\ValdeRix.xml")
 
